@@ -1,0 +1,256 @@
+Partial Public Class UserControl1
+	Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox24 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox21 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox22 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox18 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox25 As System.Windows.Forms.TextBox
+
+    Private Sub TextBox6_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox6.KeyPress
+        Dim strSQL As String
+
+
+        Dim drdb As SqlClient.SqlDataReader
+        ' The lookup runs only on Enter. Single quotes are doubled so a typed ID containing one
+        ' stays inside the SQL literal. With no match, the name and shift keep their earlier
+        ' values; with several matches, only the first row is used.
+        If e.KeyChar = Chr(13) Then
+            Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+
+            strSQL = "select * from EMPLY_B where EMP_ID = '" & Replace(Trim(Me.TextBox6.Text), "'", "''") & "'"
+            drdb = ms1.eipDR(strSQL)
+            If drdb.HasRows Then
+
+                drdb.Read()
+                Me.TextBox12.Text = drdb("EMP_NAME")
+                Me.ComboBox3.Text = drdb("SHIFT_ID")
+            End If
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+        End If
+
+    End Sub
+
+    Private Sub ComboBox4_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedValueChanged
+        Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+        Dim strSQL As String
+        Dim drdb As SqlClient.SqlDataReader
+
+        ' Reads the line group for the signed-in user. If WORKER_B has no row for the user,
+        ' message 10003 is shown, and the reader and connection are closed before leaving.
+        strSQL = "select * from WORKER_B where USERID = '" & Replace(Trim(userid), "'", "''") & "'"
+        drdb = ms1.eipDR(strSQL)
+        Dim worker As String = ""
+        If drdb.HasRows = True Then
+            drdb.Read()
+            worker = Trim(drdb("LINEGROUPID"))
+        Else
+            MsgBox(getMessage("10003"))
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+
+            Exit Sub
+        End If
+
+        drdb.Close()
+        drdb = Nothing
+        ms1.eipCloseConnect()
+        ms1 = Nothing
+
+
+    End Sub
+
+    Private Sub TextBox21_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox21.KeyPress
+        Dim strSQL As String
+
+
+        Dim drdb As SqlClient.SqlDataReader
+        If e.KeyChar = Chr(13) Then
+            Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+
+            ' This works the same as the employee lookup above: Enter only, quotes doubled, and
+            ' the fields are untouched when no employee matches.
+            strSQL = "select * from EMPLY_B where EMP_ID = '" & Replace(Trim(Me.TextBox21.Text), "'", "''") & "'"
+            drdb = ms1.eipDR(strSQL)
+            If drdb.HasRows Then
+
+                drdb.Read()
+                Me.TextBox22.Text = drdb("EMP_NAME")
+                Me.ComboBox6.Text = drdb("SHIFT_ID")
+            End If
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+        End If
+
+    End Sub
+
+    Private Sub TextBox23_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox23.KeyPress
+        Dim strSQL As String
+
+
+        Dim drdb As SqlClient.SqlDataReader
+        If e.KeyChar = Chr(13) Then
+            Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+
+            ' Enter fills in the process name. An unknown process ID leaves the previous name in
+            ' place.
+            strSQL = "select * from PROCESS_M where PROCESS_ID = '" & Replace(Trim(Me.TextBox23.Text), "'", "''") & "'"
+            drdb = ms1.eipDR(strSQL)
+            If drdb.HasRows Then
+
+                drdb.Read()
+                Me.TextBox24.Text = drdb("PROCESS_NAME")
+            End If
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+        End If
+
+    End Sub
+
+
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
+        Dim i As Integer
+
+        ' Ticks C/K on every lot row. Row 0 is skipped, as in the other grid loops.
+        For i = 1 To Me.C1FlexGrid4.Rows.Count - 1
+            C1FlexGrid4.SetData(i, get_Grid_index("C/K", C1FlexGrid4), True, True)
+        Next
+    End Sub
+
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
+        ' Cancel only swaps the panel back for the tabs and leaves all grids as they are.
+        Panel2.Visible = False
+        Me.TabControl1.Visible = True
+
+    End Sub
+
+
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
+
+        Panel2.Visible = False
+        TabControl1.Visible = True
+        Dim i, j As Integer
+        ' The operator and shift from the dialog are copied to the main tab before validation, so
+        ' they are kept even when the copy is rejected.
+        TextBox5.Text = Trim(TextBox21.Text)
+        TextBox55.Text = Trim(TextBox22.Text)
+
+        ComboBox2.Text = Trim(ComboBox6.Text)
+
+        for i = 1 to C1FlexGrid4.rows.count - 1
+			' A checked lot with a blank move-out step stops the copy with message 10007. This
+			' check runs before the grids below are cleared, so a rejected pick leaves the move
+			' grid as it was.
+			if C1FlexGrid4.getData(i , Get_Grid_index ("C/K" , C1FlexGrid4)) = True And Trim(C1FlexGrid4.getData(i , Get_Grid_index ("Move Out Process No" , C1FlexGrid4))) = "" Then
+				MsgBox(getMessage ("10007"))
+				Exit Sub
+			End If
+		Next
+		
+		' Resets every move-grid row by unchecking C/K and blanking columns 2 onward. Columns 0
+		' and 1 are not touched by this loop.
+		for i = 1 to C1FlexGrid1.rows.count -1
+			C1FlexGrid1.setData (i , Get_Grid_Index ("C/K" , C1FlexGrid1) , False , True)
+			for j = 2 to C1FlexGrid1.cols.count -1
+				C1FlexGrid1.setData (i , j , "" , True)
+			next
+		Next
+		
+		' The second grid is reset the same way, and nothing below refills it.
+		for i = 1 to C1FlexGrid2.rows.count -1
+			C1FlexGrid2.setData (i , Get_Grid_Index ("C/K" , C1FlexGrid2) , False , True)
+			for j = 2 to C1FlexGrid2.cols.count -1
+				C1FlexGrid2.setData (i , j , "" , True)
+			next
+		Next
+		
+		' Checked lots are packed into consecutive move-grid rows starting at row 1. If lot rows 2
+		' and 5 are checked, they land in rows 1 and 2.
+		j = 1
+		For i = 1 To C1FlexGrid4.Rows.Count - 1
+			If C1FlexGrid4.GetData(i, Get_Grid_index("C/K", C1FlexGrid4)) = True Then
+				C1FlexGrid1.setData(j, Get_Grid_index("C/K", C1FlexGrid1), True, True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Run NO", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Run NO", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Product ID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Product ID", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Product Name", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Product Name", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process No", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process No", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process ID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process ID", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process Name", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process Name", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j, Get_Grid_index("Move Out Process No", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move Out Process No", C1FlexGrid4)), True)
+				' Captions are looked up in each grid separately. The move grid uses "Move Out
+				' ProcessID" while the lot grid uses "Move Out Process ID", so renaming either one
+				' breaks this copy.
+				C1FlexGrid1.setData(j, Get_Grid_index("Move Out ProcessID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move Out Process ID", C1FlexGrid4)), True)
+				C1FlexGrid1.setData(j , Get_Grid_Index("Move Out Process Name" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("Move Out Process Name" , C1FlexGrid4)) , True)
+				C1FlexGrid1.setData(j , Get_Grid_Index("Orginal WIP" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("Orginal WIP" , C1FlexGrid4)) , True)
+				C1FlexGrid1.setData(j , Get_Grid_Index("M/O Doc Type" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("M/O Doc Type" , C1FlexGrid4)) , True)
+				C1FlexGrid1.setData(j , Get_Grid_Index("M/O Doc No" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("M/O Doc No" , C1FlexGrid4)) , True)
+				j = j + 1
+			End If
+		Next
+		
+    End Sub
+
+    Private Sub TextBox28_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox28.KeyPress
+        Dim strSQL As String
+
+        Dim drdb As SqlClient.SqlDataReader
+        If e.KeyChar = Chr(13) Then
+            Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+
+
+            ' This works the same as the employee lookup above: Enter only, quotes doubled, and
+            ' the fields are untouched when no employee matches.
+            strSQL = "select * from EMPLY_B where EMP_ID = '" & Replace(Trim(Me.TextBox28.Text), "'", "''") & "'"
+            drdb = ms1.eipDR(strSQL)
+            If drdb.HasRows Then
+
+                drdb.Read()
+                Me.TextBox29.Text = drdb("EMP_NAME")
+                Me.ComboBox5.Text = drdb("SHIFT_ID")
+            End If
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+        End If
+
+    End Sub
+
+    Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
+        Dim strSQL As String
+        Dim drdb As SqlClient.SqlDataReader
+        If e.KeyChar = Chr(13) Then
+            Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
+
+
+            ' Enter fills in the process name. An unknown process ID leaves the previous name in
+            ' place.
+            strSQL = "select * from PROCESS_M where PROCESS_ID = '" & Replace(Trim(Me.TextBox18.Text), "'", "''") & "'"
+            drdb = ms1.eipDR(strSQL)
+            If drdb.HasRows Then
+
+                drdb.Read()
+                Me.TextBox25.Text = drdb("PROCESS_NAME")
+            End If
+            drdb.Close()
+            drdb = Nothing
+            ms1.eipCloseConnect()
+            ms1 = Nothing
+        End If
+
+    End Sub
+
+End Class
