@@ -1,4 +1,4 @@
-Module Module1
+Public Module Module1
     Public errorarry() As String
     Public view_doctype As String
     Public limitButtons As String
@@ -31,7 +31,7 @@ Module Module1
         Dim DateYear, DateMonth, DateDate, FullDate
         DateYear = Year(Now)
         DateMonth = Month(Now)
-        DateDate = Day(Now)
+        DateDate = DateAndTime.Day(Now)
         ' This produces yyyymmdd. For example, month 5 and day 7 become "05" and "07".
         If DateMonth < 10 Then DateMonth = "0" & DateMonth
         If DateDate < 10 Then DateDate = "0" & DateDate

@@ -253,4 +253,68 @@ Partial Public Class UserControl1
 
     End Sub
 
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        ' Auto Check In opens Panel1 the way Button9_Click opens Panel3.
+        If fflag(3) = "I" Then
+            TabControl1.Visible = False
+            Panel2.Visible = False
+            Panel3.Visible = False
+            Panel6.Visible = False
+            Panel1.Left = 0
+            Panel1.Top = 50
+            TextBox6.Text = ""
+            TextBox12.Text = ""
+            ComboBox3.Text = ""
+            ComboBox4.Text = ""
+            TextBox14.Text = ""
+            Panel1.Visible = True
+        Else
+            MsgBox(getMessage("00008"))
+        End If
+    End Sub
+
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        ' Auto Trans opens Panel2 the way Button9_Click opens Panel3.
+        If fflag(3) = "I" Then
+            TabControl1.Visible = False
+            Panel1.Visible = False
+            Panel3.Visible = False
+            Panel6.Visible = False
+            Panel2.Left = 0
+            Panel2.Top = 50
+            TextBox21.Text = ""
+            TextBox22.Text = ""
+            ComboBox6.Text = ""
+            ComboBox7.Text = ""
+            Dim i1, i2 As Integer
+            For i1 = 1 To C1FlexGrid4.Rows.Count - 1
+                C1FlexGrid4.SetData(i1, get_Grid_index("C/K", C1FlexGrid4), False, True)
+                For i2 = 1 To C1FlexGrid4.Cols.Count - 1
+                    C1FlexGrid4.SetData(i1, i2, "", True)
+                Next
+            Next
+            Panel2.Visible = True
+        Else
+            MsgBox(getMessage("00008"))
+        End If
+    End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
+        ' The operator, name and shift go into the document, and the M/O into the MO Doc box as
+        ' "type-number", the form Save splits at "-".
+        Panel1.Visible = False
+        TabControl1.Visible = True
+        TextBox5.Text = Trim(TextBox6.Text)
+        TextBox55.Text = Trim(TextBox12.Text)
+        ComboBox2.Text = Trim(ComboBox3.Text)
+        TextBox43.Text = Trim(ComboBox4.Text) & "-" & Trim(TextBox14.Text)
+    End Sub
+
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click, Button21.Click
+        ' Exit of Panel1 and Panel3 works like Button19 of Panel2.
+        Panel1.Visible = False
+        Panel3.Visible = False
+        Me.TabControl1.Visible = True
+    End Sub
+
 End Class

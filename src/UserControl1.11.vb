@@ -53,6 +53,10 @@ Partial Public Class UserControl1
         End If
 
         Dim tmp_xx As String
+        If ComboBox1.Text = "" Then
+            MsgBox(getMessage("00007"))
+            Exit Sub
+        End If
 
         tmp_xx = Trim(get_filit(ComboBox1.Text, 2))
         If tmp_xx = "D3" Then
@@ -93,10 +97,6 @@ Partial Public Class UserControl1
             Dim ssql As String
             Dim ooDB As oleDB
             Dim doc_str As String
-            If ComboBox1.Text = "" Then
-                MsgBox(getMessage("00007"))
-                Exit Sub
-            End If
             ooDB = New oleDB(wipcon_site)
             Dim doc_flag As String = ""
             ssql = "select * from DOCTYPE_M where DOCTYPE = '" + Trim(get_filit(ComboBox1.Text, 0)) + "'"
@@ -388,7 +388,7 @@ Partial Public Class UserControl1
                         eipstring = eipstring & ",NG = NG - " & Trim(odr("NG")) & " where RUNNO = '" & Trim(odr("RUNNO")) & "' and PROCESS_NO = '" & Trim(odr("MOVEIN_PROCESSNO")) & "' and MO_DOCTYPE = '" & Trim(odr("MO_DOCTYPE")) & "' and MO_DOCNO = '" & Trim(odr("MO_DOCNO")) & "'"
                         TextBox48.Text = TextBox48.Text & "===" & eipstring
                         ingDB.eipExec(eipstring)
-                        eipstring = "update EPI_WIP_RUNNO_S set WIP = INQTY - OUTQTY - NG,MOVEOUT_DOC  = '',MOVEOUT_DATE = '',MOVEOUT_TIME = '" & Trim(TextBox4.Text) & "',MOVEOUT_USERID = ''"
+                        eipstring = "update EPI_WIP_RUNNO_S set WIP = INQTY - OUTQTY - NG,MOVEOUT_DOC  = '',MOVEOUT_DATE = '',MOVEOUT_TIME = '',MOVEOUT_USERID = ''"
                         eipstring = eipstring & " where RUNNO = '" & Trim(odr("RUNNO")) & "' and PROCESS_NO = '" & Trim(odr("MOVEIN_PROCESSNO")) & "' and MO_DOCTYPE = '" & Trim(odr("MO_DOCTYPE")) & "' and MO_DOCNO = '" & Trim(odr("MO_DOCNO")) & "'"
                         TextBox48.Text = TextBox48.Text & "===" & eipstring
                         ingDB.eipExec(eipstring)
@@ -457,7 +457,7 @@ Partial Public Class UserControl1
                 eipstring = "delete EPI_MOVEINOUT_WAFERID_D where DOCTYPE = '" & Trim(get_filit(ComboBox1.Text, 0)) & "' and DOCNO = '" & Trim(TextBox8.Text) & "'"
                 TextBox48.Text = TextBox48.Text & "===" & eipstring
                 ingDB.eipExec(eipstring)
-                eipstring = "update EPI_MOVEINOUT_M set UDATE = '" & Trim(TextBox71.Text) & "',UTIME = '" & Trim(TextBox4.Text) & "',USERID = '" & Trim(TextBox5.Text) & "',OUT_WAREHOUSE_ID = '"
+                eipstring = "update EPI_MOVEINOUT_M set UDATE = '" & Trim(TextBox71.Text) & "',UTIME = '" & Trim(TextBox4.Text) & "',USERID = '" & Trim(TextBox9.Text) & "',OUT_WAREHOUSE_ID = '"
                 eipstring = eipstring & Trim(TextBox1.Text) & "',NG_WAREHOUSE_ID = '" & Trim(TextBox10.Text) & "',OPID = '" & Trim(TextBox5.Text) & "',SHIFTID = '" & Trim(get_filit(ComboBox2.Text, 0)) & "',REQUISITE_DOC = '"
                 eipstring = eipstring & Trim(TextBox43.Text) & "',OUT_INVENTORY_DOC = '" & Trim(TextBox3.Text) & "',NG_INVENTORY_DOC = '" & Trim(TextBox11.Text) & "',MEMO = '" & Trim(TextBox7.Text) & "-取消投料:" & GetSystemDate() & "' where DOCTYPE = '"
                 eipstring = eipstring & Trim(get_filit(ComboBox1.Text, 0)) & "' and DOCNO = '" & Trim(TextBox8.Text) & "'"

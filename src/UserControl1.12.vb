@@ -307,6 +307,96 @@ Partial Public Class UserControl1
         oleDB1 = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Auto Trans: lists the lots at the process chosen in ComboBox7 into C1FlexGrid4. The lot's
+    ''' step is the Move In step and the next step in EPI_WIP_RUNNO_S the Move Out step.
+    ''' </summary>
+    Private Sub Button16_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button16.Click
+        Dim lots As DataTable = get_auto_lots(TextBox21.Text, ComboBox7.Text)
+        If lots Is Nothing Then Exit Sub
+        fill_auto_lots(C1FlexGrid4, lots, "Move In")
+        Using cn As New SqlConnection(wipcon_site)
+            Dim cmd As New SqlCommand("select top 1 * from EPI_WIP_RUNNO_S where MO_DOCTYPE = @MO_DOCTYPE and MO_DOCNO = @MO_DOCNO and RUNNO = @RUNNO and PROCESS_NO > @PROCESS_NO order by PROCESS_NO asc", cn)
+            cn.Open()
+            Dim j As Integer
+            For j = 0 To lots.Rows.Count - 1
+                cmd.Parameters.Clear()
+                cmd.Parameters.AddWithValue("@MO_DOCTYPE", lots.Rows(j).Item("MO_DOCTYPE"))
+                cmd.Parameters.AddWithValue("@MO_DOCNO", lots.Rows(j).Item("MO_DOCNO"))
+                cmd.Parameters.AddWithValue("@RUNNO", lots.Rows(j).Item("RUNNO"))
+                cmd.Parameters.AddWithValue("@PROCESS_NO", lots.Rows(j).Item("PROCESS_NO"))
+                Using dr As SqlDataReader = cmd.ExecuteReader()
+                    If dr.Read() Then
+                        C1FlexGrid4.SetData(j + 1, get_Grid_index("Move Out Process No", C1FlexGrid4), dr("PROCESS_NO"), True)
+                        C1FlexGrid4.SetData(j + 1, get_Grid_index("Move Out Process ID", C1FlexGrid4), dr("PROCESS_ID"), True)
+                        C1FlexGrid4.SetData(j + 1, get_Grid_index("Move Out Process Name", C1FlexGrid4), dr("PROCESS_NAME"), True)
+                    End If
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Auto Check Out: lists the lots at the process chosen in ComboBox13 into C1FlexGrid5, with
+    ''' the lot's step as the Move Out step.
+    ''' </summary>
+    Private Sub Button20_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button20.Click
+        Dim lots As DataTable = get_auto_lots(TextBox28.Text, ComboBox13.Text)
+        If lots Is Nothing Then Exit Sub
+        fill_auto_lots(C1FlexGrid5, lots, "Move Out")
+    End Sub
+
+    ''' <summary>
+    ''' The lots of V_TELROVAN_07 at the process of a "PROCESS_ID,PROCESS_NAME" item, within the
+    ''' user's line group as in Button36_Click. Nothing when the operator is blank (10002) or the
+    ''' user is not in WORKER_B (10003).
+    ''' </summary>
+    Private Function get_auto_lots(ByVal opid As String, ByVal process As String) As DataTable
+        If Trim(opid) = "" Then
+            MsgBox(getMessage("10002"))
+            Return Nothing
+        End If
+        Using cn As New SqlConnection(wipcon_site)
+            Dim cmd As New SqlCommand("select LINEGROUPID from WORKER_B where USERID = @USERID", cn)
+            cmd.Parameters.AddWithValue("@USERID", Trim(userid))
+            cn.Open()
+            Dim lgid As Object = cmd.ExecuteScalar()
+            If lgid Is Nothing Then
+                MsgBox(getMessage("10003"))
+                Return Nothing
+            End If
+            ' "9999" means all line groups.
+            cmd = New SqlCommand("select * from V_TELROVAN_07 where PROCESS_ID = @PROCESS_ID and (@LINEGROUPID = '9999' or LINEGROUPID = @LINEGROUPID) order by MO_DOCTYPE, MO_DOCNO, RUNNO", cn)
+            cmd.Parameters.AddWithValue("@PROCESS_ID", Trim(get_filit(process, 0)))
+            cmd.Parameters.AddWithValue("@LINEGROUPID", Trim(lgid))
+            Dim lots As New DataTable
+            Dim da As New SqlDataAdapter(cmd)
+            da.Fill(lots)
+            Return lots
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Puts the lots in rows 1 to Count of an Auto panel's grid, unticked, with the lot's step in
+    ''' the step columns whose captions start with stepCaption.
+    ''' </summary>
+    Private Sub fill_auto_lots(ByVal grid As C1FlexGrid, ByVal lots As DataTable, ByVal stepCaption As String)
+        Dim j As Integer
+        grid.Rows.Count = lots.Rows.Count + 1
+        For j = 0 To lots.Rows.Count - 1
+            grid.SetData(j + 1, get_Grid_index("C/K", grid), False, True)
+            grid.SetData(j + 1, get_Grid_index("Run NO", grid), lots.Rows(j).Item("RUNNO"), True)
+            grid.SetData(j + 1, get_Grid_index("Product ID", grid), lots.Rows(j).Item("PRODUCTID"), True)
+            grid.SetData(j + 1, get_Grid_index("Product Name", grid), lots.Rows(j).Item("PRODUCTNAME"), True)
+            grid.SetData(j + 1, get_Grid_index(stepCaption & " Process No", grid), lots.Rows(j).Item("PROCESS_NO"), True)
+            grid.SetData(j + 1, get_Grid_index(stepCaption & " Process ID", grid), lots.Rows(j).Item("PROCESS_ID"), True)
+            grid.SetData(j + 1, get_Grid_index(stepCaption & " Process Name", grid), lots.Rows(j).Item("PROCESS_NAME"), True)
+            grid.SetData(j + 1, get_Grid_index("Orginal WIP", grid), lots.Rows(j).Item("WIP"), True)
+            grid.SetData(j + 1, get_Grid_index("M/O Doc Type", grid), lots.Rows(j).Item("MO_DOCTYPE"), True)
+            grid.SetData(j + 1, get_Grid_index("M/O Doc No", grid), lots.Rows(j).Item("MO_DOCNO"), True)
+        Next j
+    End Sub
+
     Private Sub Button35_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button35.Click
         Dim grow As Integer
         ' Ticks every result row. The ticks take effect only when Button34 copies them.
@@ -323,14 +413,14 @@ Partial Public Class UserControl1
 
     ''' <summary>
     ''' Copies the ticked lots from C1FlexGrid7 into C1FlexGrid1. The header fields here are filled
-    ''' from TextBox28, TextBox29 and ComboBox5.
+    ''' from the panel's TextBox32, TextBox33 and ComboBox16.
     ''' </summary>
     Private Sub Button34_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button34.Click
         Panel5.Visible = False
         TabControl1.Visible = True
-        TextBox5.Text = Trim(TextBox28.Text)
-        TextBox55.Text = Trim(TextBox29.Text)
-        ComboBox2.Text = Trim(ComboBox5.Text)
+        TextBox5.Text = Trim(TextBox32.Text)
+        TextBox55.Text = Trim(TextBox33.Text)
+        ComboBox2.Text = Trim(ComboBox16.Text)
 
         Dim ck, i_row, i_col As Integer
 
@@ -416,7 +506,8 @@ Partial Public Class UserControl1
     End Function
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-
+        ' Prints the query results, the same data that To Excel exports.
+        C1FlexGrid3.PrintGrid(GroupBox1.Text)
     End Sub
 
     Private Sub Panel6_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel6.Paint

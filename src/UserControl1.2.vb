@@ -204,6 +204,7 @@ Partial Public Class UserControl1
         Button29.Enabled = b1
 
         C1FlexGrid1.Cols(get_Grid_index("C/K", C1FlexGrid1)).AllowEditing = b1
+        C1FlexGrid1.Cols(get_Grid_index("Run NO", C1FlexGrid1)).AllowEditing = b1
         C1FlexGrid1.Cols(get_Grid_index("Move In Process No", C1FlexGrid1)).AllowEditing = b1
         C1FlexGrid1.Cols(get_Grid_index("Move Out Process No", C1FlexGrid1)).AllowEditing = b1
         C1FlexGrid2.Cols(get_Grid_index("C/K", C1FlexGrid2)).AllowEditing = b1
@@ -213,6 +214,7 @@ Partial Public Class UserControl1
         C1FlexGrid2.Cols(get_Grid_index("F/M Code", C1FlexGrid2)).AllowEditing = b1
         If b1 Then
             C1FlexGrid1.Cols(get_Grid_index("C/K", C1FlexGrid1)).StyleNew.BackColor = Color.White
+            C1FlexGrid1.Cols(get_Grid_index("Run NO", C1FlexGrid1)).StyleNew.BackColor = Color.White
             C1FlexGrid1.Cols(get_Grid_index("Move In Process No", C1FlexGrid1)).StyleNew.BackColor = Color.White
             C1FlexGrid1.Cols(get_Grid_index("Move Out Process No", C1FlexGrid1)).StyleNew.BackColor = Color.White
             C1FlexGrid2.Cols(get_Grid_index("C/K", C1FlexGrid2)).StyleNew.BackColor = Color.Silver
@@ -222,6 +224,7 @@ Partial Public Class UserControl1
             C1FlexGrid2.Cols(get_Grid_index("F/M Code", C1FlexGrid2)).StyleNew.BackColor = Color.White
         Else
             C1FlexGrid1.Cols(get_Grid_index("C/K", C1FlexGrid1)).StyleNew.BackColor = Color.Silver
+            C1FlexGrid1.Cols(get_Grid_index("Run NO", C1FlexGrid1)).StyleNew.BackColor = Color.Silver
             C1FlexGrid1.Cols(get_Grid_index("Move In Process No", C1FlexGrid1)).StyleNew.BackColor = Color.Silver
             C1FlexGrid1.Cols(get_Grid_index("Move Out Process No", C1FlexGrid1)).StyleNew.BackColor = Color.Silver
             C1FlexGrid2.Cols(get_Grid_index("C/K", C1FlexGrid2)).StyleNew.BackColor = Color.Silver
@@ -313,8 +316,9 @@ Partial Public Class UserControl1
             TextBox39.Text = username
             TextBox71.Text = GetSystemDate()
             TextBox4.Text = GetSystemTime()
-            ' Positions 4 and 5 are set, so only Cancel and Save remain available while adding.
-            buttom_enabled(limitButtons, "000011000000000000000000000000")
+            ' Positions 4 to 9 are set: Cancel, Save, the three Auto panels and Setup, which open
+            ' only while adding.
+            buttom_enabled(limitButtons, "000011111100000000000000000000")
             TabControl1.SelectedTab = TabPage1
         End If
     End Sub

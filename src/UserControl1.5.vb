@@ -21,7 +21,7 @@ Partial Public Class UserControl1
         ' the new ones. Row 0 is the header, and columns 0 and 1 are kept.
         MaxRow = C1FlexGrid1.Rows.Count - 1
         For i = 1 To MaxRow
-            C1FlexGrid1.SetData(i, Grid_index("C/K", C1FlexGrid1), False)
+            C1FlexGrid1.SetData(i, get_Grid_index("C/K", C1FlexGrid1), False)
             MaxCol = C1FlexGrid1.Cols.Count - 1
             For j = 2 To MaxCol
                 C1FlexGrid1.SetData(i, j, "")
@@ -30,7 +30,7 @@ Partial Public Class UserControl1
 
         MaxRow = C1FlexGrid2.Rows.Count - 1
         For i = 1 To MaxRow
-            C1FlexGrid2.SetData(i, Grid_index("C/K", C1FlexGrid2), False)
+            C1FlexGrid2.SetData(i, get_Grid_index("C/K", C1FlexGrid2), False)
             MaxCol = C1FlexGrid2.Cols.Count - 1
             For j = 2 To MaxCol
                 C1FlexGrid2.SetData(i, j, "")
@@ -43,20 +43,20 @@ Partial Public Class UserControl1
         i1 = 1
         MaxRow = C1FlexGrid5.Rows.Count - 1
         For i = 1 To MaxRow
-            If C1FlexGrid5.GetData(i, Grid_index("C/K", C1FlexGrid5)) = True Then
-                C1FlexGrid1.SetData(i1, Grid_index("C/K", C1FlexGrid1), True)
-                C1FlexGrid1.SetData(i1, Grid_index("Run NO", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Run NO", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("Product ID", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Product ID", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("Product Name", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Product Name", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("Move Out Process No", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Move Out Process No", C1FlexGrid5)))
+            If C1FlexGrid5.GetData(i, get_Grid_index("C/K", C1FlexGrid5)) = True Then
+                C1FlexGrid1.SetData(i1, get_Grid_index("C/K", C1FlexGrid1), True)
+                C1FlexGrid1.SetData(i1, get_Grid_index("Run NO", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Run NO", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Product ID", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Product ID", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Product Name", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Product Name", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Move Out Process No", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Move Out Process No", C1FlexGrid5)))
                 ' Each grid's own column caption is used here, so target "Move Out ProcessID" and
                 ' source "Move Out Process ID" differ on purpose. Keep every caption exactly as
                 ' spelled, including "Orginal WIP".
-                C1FlexGrid1.SetData(i1, Grid_index("Move Out ProcessID", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Move Out Process ID", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("Move Out Process Name", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Move Out Process Name", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("Orginal WIP", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("Orginal WIP", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("M/O Doc Type", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("M/O Doc Type", C1FlexGrid5)))
-                C1FlexGrid1.SetData(i1, Grid_index("M/O Doc No", C1FlexGrid1), C1FlexGrid5.GetData(i, Grid_index("M/O Doc No", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Move Out ProcessID", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Move Out Process ID", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Move Out Process Name", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Move Out Process Name", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("Orginal WIP", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("Orginal WIP", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("M/O Doc Type", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("M/O Doc Type", C1FlexGrid5)))
+                C1FlexGrid1.SetData(i1, get_Grid_index("M/O Doc No", C1FlexGrid1), C1FlexGrid5.GetData(i, get_Grid_index("M/O Doc No", C1FlexGrid5)))
                 i1 = i1 + 1
             End If
         Next
@@ -68,7 +68,7 @@ Partial Public Class UserControl1
 
         ' Starts at 1 so the header row is never ticked.
         For j = 1 To C1FlexGrid5.Rows.Count - 1
-            C1FlexGrid5.SetData(j, Grid_index("C/K", C1FlexGrid5), True)
+            C1FlexGrid5.SetData(j, get_Grid_index("C/K", C1FlexGrid5), True)
         Next
 
     End Sub
@@ -86,7 +86,7 @@ Partial Public Class UserControl1
             Dim i, j, maxrow, MaxCol As Integer
             maxrow = C1FlexGrid2.Rows.Count - 1
             For i = 1 To maxrow
-                C1FlexGrid2.SetData(i, Grid_index("C/K", C1FlexGrid2), False)
+                C1FlexGrid2.SetData(i, get_Grid_index("C/K", C1FlexGrid2), False)
                 MaxCol = C1FlexGrid2.Cols.Count - 1
                 For j = 2 To MaxCol
                     C1FlexGrid2.SetData(i, j, "")

@@ -155,7 +155,7 @@ Partial Public Class UserControl1
                             Me.C1FlexGrid2.Cols(get_Grid_index("In Qty", C1FlexGrid2)).AllowEditing = False
                             ' Wafers with no WIP at this step are unticked, so only wafers holding
                             ' stock stay selected.
-                            If C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2)) = 0 Then
+                            If Val(C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2))) = 0 Then
                                 C1FlexGrid2.SetData(ldecr, get_Grid_index("C/K", C1FlexGrid2), False)
 
                             End If
@@ -165,7 +165,7 @@ Partial Public Class UserControl1
                             C1FlexGrid2.SetData(ldecr, get_Grid_index("Balance", C1FlexGrid2), "0")
                             C1FlexGrid2.SetData(ldecr, get_Grid_index("Out Qty", C1FlexGrid2), Trim(C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2))))
                             Me.C1FlexGrid2.Cols(get_Grid_index("In Qty", C1FlexGrid2)).AllowEditing = False
-                            If C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2)) = 0 Then
+                            If Val(C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2))) = 0 Then
                                 C1FlexGrid2.SetData(ldecr, get_Grid_index("C/K", C1FlexGrid2), False)
                             End If
                         End If

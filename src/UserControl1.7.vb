@@ -40,13 +40,13 @@ Partial Public Class UserControl1
 
             Dim mode As String
             ' The mode is taken from ComboBox1 through filit. Only D1, D2 and D3 are handled.
-            mode = Trim(filit(ComboBox1.Text, 2))
+            mode = Trim(get_filit(ComboBox1.Text, 2))
             If mode = "D1" Then
                 ' D1 takes the lowest-numbered step for this order and run even when its WIP is 0.
                 ' D2 and D3 skip steps with WIP = 0. If no row matches, the grid row is left
                 ' unchanged.
-                sql = "select Top 1 * from dbo.V_TELROVAN_11 where MO_DOCTYPE = '" & Replace(Trim(filit(ComboBox4.Text, 0)), "'", "''") & _
-                    "' and MO_DOCNO = '" & Replace(Trim(filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
+                sql = "select Top 1 * from dbo.V_TELROVAN_11 where MO_DOCTYPE = '" & Replace(Trim(get_filit(ComboBox4.Text, 0)), "'", "''") & _
+                    "' and MO_DOCNO = '" & Replace(Trim(get_filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
 
                 wrdr = wc.eipDR(sql)
                 If wrdr.HasRows Then
@@ -70,8 +70,8 @@ Partial Public Class UserControl1
                     C1FlexGrid1.SetData(rowIndex, get_Grid_index("NG", C1FlexGrid1), "0", True)
                 End If
             ElseIf mode = "D2" Then
-                sql = "select Top 1 * from dbo.V_TELROVAN_11 where WIP <> 0 and MO_DOCTYPE = '" & Replace(Trim(filit(ComboBox4.Text, 0)), "'", "''") & _
-                    "' and MO_DOCNO = '" & Replace(Trim(filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
+                sql = "select Top 1 * from dbo.V_TELROVAN_11 where WIP <> 0 and MO_DOCTYPE = '" & Replace(Trim(get_filit(ComboBox4.Text, 0)), "'", "''") & _
+                    "' and MO_DOCNO = '" & Replace(Trim(get_filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
 
                 wrdr = wc.eipDR(sql)
 
@@ -108,15 +108,15 @@ Partial Public Class UserControl1
                     If wrdr2.HasRows Then
                         wrdr2.Read()
                         C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process No", C1FlexGrid1), wrdr2("PROCESS_NO"), True)
-                        C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process ID", C1FlexGrid1), wrdr2("PROCESS_ID"), True)
+                        C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out ProcessID", C1FlexGrid1), wrdr2("PROCESS_ID"), True)
                         C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process Name", C1FlexGrid1), wrdr2("PROCESS_NAME"), True)
                         wrdr2.Close()
                         wrdr2 = Nothing
                     End If
                 End If
             ElseIf mode = "D3" Then
-                sql = "select Top 1 * from dbo.V_TELROVAN_11 where WIP <> 0 and MO_DOCTYPE = '" & Replace(Trim(filit(ComboBox4.Text, 0)), "'", "''") & _
-                    "' and MO_DOCNO = '" & Replace(Trim(filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
+                sql = "select Top 1 * from dbo.V_TELROVAN_11 where WIP <> 0 and MO_DOCTYPE = '" & Replace(Trim(get_filit(ComboBox4.Text, 0)), "'", "''") & _
+                    "' and MO_DOCNO = '" & Replace(Trim(get_filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
 
                 wrdr = wc.eipDR(sql)
 
@@ -169,7 +169,7 @@ Partial Public Class UserControl1
             wrdr.Close()
             wrdr = Nothing
             Dim mode As String
-            mode = Trim(filit(ComboBox1.Text, 2))
+            mode = Trim(get_filit(ComboBox1.Text, 2))
             ' For D1 and D2 this second lookup matches on PROCESS_NO and RUNNO only, not on the
             ' order document. It overwrites the ID and Name just set from EPI_WIP_RUNNO_S, and
             ' also rewrites the order fields from the first row it finds.
@@ -203,11 +203,11 @@ Partial Public Class UserControl1
         ElseIf get_Grid_index("Move Out Process No", C1FlexGrid1) = columnIndex Then
             Dim mwc As New eip.Class.DB.oleDB(wipcon_site)
             C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out ProcessID", C1FlexGrid1), "", True)
-            C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move In Process Name", C1FlexGrid1), "", True)
+            C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process Name", C1FlexGrid1), "", True)
 
             Dim msql As String = "select * from EPI_WIP_RUNNO_S where MO_DOCTYPE = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("M/O Doc Type", C1FlexGrid1))), "'", "''") & _
                 "' and MO_DOCNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("M/O Doc No", C1FlexGrid1))), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & _
-                "' and PROCESS_NO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Move In Process No", C1FlexGrid1))), "'", "''") & "'"
+                "' and PROCESS_NO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Move Out Process No", C1FlexGrid1))), "'", "''") & "'"
             Dim wrdr As SqlDataReader = mwc.eipDR(msql)
             If wrdr.HasRows Then
                 wrdr.Read()
@@ -221,7 +221,7 @@ Partial Public Class UserControl1
             wrdr.Close()
             wrdr = Nothing
             Dim mode As String
-            mode = Trim(filit(ComboBox1.Text, 2))
+            mode = Trim(get_filit(ComboBox1.Text, 2))
             ' In D3 mode, the view row found by the Move Out Process No is written into the Move
             ' In columns, and nothing is written to the Move Out columns from the view.
             If mode = "D3" Then

@@ -36,7 +36,7 @@ Partial Public Class UserControl1
             cacl()
         ElseIf get_Grid_index("Out Qty", C1FlexGrid2) = cols Then
             Dim stros As String
-            stros = Trim(filit(ComboBox1.Text, 2))
+            stros = Trim(get_filit(ComboBox1.Text, 2))
             ' For D2 and D3, whatever is not moved out counts as NG and the row balance is forced
             ' to 0. Example: Original WIP 100, In 20, Out 110 gives NG 10. If any of the three
             ' cells fails to parse, the row is left as it was.
@@ -58,7 +58,7 @@ Partial Public Class UserControl1
             cacl()
         ElseIf get_Grid_index("NG", C1FlexGrid2) = cols Then
             Dim stros As String
-            stros = Trim(filit(ComboBox1.Text, 2))
+            stros = Trim(get_filit(ComboBox1.Text, 2))
             ' Mirror of the Out Qty case: Out = Original WIP + In - NG, and Balance is forced to
             ' 0. Example: 100 + 20 - 10 gives Out 110.
             If stros = "D2" Or stros = "D3" Then

@@ -160,7 +160,7 @@ Partial Public Class UserControl1
                     If Not IsDBNull(objRDR1.Item("MOVEIN_PROCESSID")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move In Process ID", C1FlexGrid2), objRDR1.Item("MOVEIN_PROCESSID"), True)
                     If Not IsDBNull(objRDR1.Item("MOVEIN_PROCESSNAME")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move In Process Name", C1FlexGrid2), objRDR1.Item("MOVEIN_PROCESSNAME"), True)
                     If Not IsDBNull(objRDR1.Item("MOVEOUT_PROCESSNO")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move Out Process No", C1FlexGrid2), objRDR1.Item("MOVEOUT_PROCESSNO"), True)
-                    If Not IsDBNull(objRDR1.Item("MOVEOUT_PROCESSID")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move Out ProcessID", C1FlexGrid2), objRDR1.Item("MOVEOUT_PROCESSID"), True)
+                    If Not IsDBNull(objRDR1.Item("MOVEOUT_PROCESSID")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move Out Process ID", C1FlexGrid2), objRDR1.Item("MOVEOUT_PROCESSID"), True)
                     If Not IsDBNull(objRDR1.Item("MOVEOUT_PROCESSNAME")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("Move Out Process Name", C1FlexGrid2), objRDR1.Item("MOVEOUT_PROCESSNAME"), True)
                     If Not IsDBNull(objRDR1.Item("MO_DOCTYPE")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("M/O Doc Type", C1FlexGrid2), objRDR1.Item("MO_DOCTYPE"), True)
                     If Not IsDBNull(objRDR1.Item("MO_DOCNO")) Then C1FlexGrid2.SetData(i + 1, get_Grid_index("M/O Doc No", C1FlexGrid2), objRDR1.Item("MO_DOCNO"), True)

@@ -123,10 +123,10 @@ Partial Public Class UserControl1
             Dim sText As String = "0000"
             ' Columns are found by heading text, so these lookups depend on the headings set
             ' above; renaming a heading there breaks them.
-            sno1Col = Module1.Grid_index("SNO-1", C1FlexGrid1)
+            sno1Col = Module1.get_Grid_index("SNO-1", C1FlexGrid1)
             ' Both grids get the same serial number in their SNO-1 column on each row.
-            sno2Col = Module1.Grid_index("SNO-1", C1FlexGrid2)
-            engCol = Module1.Grid_index("Eng Data", C1FlexGrid2)
+            sno2Col = Module1.get_Grid_index("SNO-1", C1FlexGrid2)
+            engCol = Module1.get_Grid_index("Eng Data", C1FlexGrid2)
             ' Row 0 holds the headings, so numbering starts at row 1. The count comes from
             ' C1FlexGrid1, so C1FlexGrid2 needs at least as many rows.
             For rowIdx = 1 To C1FlexGrid1.Rows.Count - 1
@@ -249,7 +249,7 @@ Partial Public Class UserControl1
                     fmList = fmList & Trim(CStr(dr("FM_ID"))) & "|"
                 End If
             End While
-            C1FlexGrid2.Cols(Module1.Grid_index("F/M Code", C1FlexGrid2)).ComboList = fmList
+            C1FlexGrid2.Cols(Module1.get_Grid_index("F/M Code", C1FlexGrid2)).ComboList = fmList
             dr.Close()
             dr = Nothing
             conn.eipCloseConnect()

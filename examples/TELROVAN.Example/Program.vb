@@ -1,0 +1,19 @@
+' The portal's part, in short: hands the session to the control and shows it.
+Imports System.Configuration
+Imports System.Windows.Forms
+
+Module Program
+    Sub Main()
+        Module1.wipcon_site = ConfigurationManager.AppSettings("wipcon_site")
+        Module1.userid = ConfigurationManager.AppSettings("userid")
+        Module1.username = ConfigurationManager.AppSettings("username")
+        Module1.limitButtons = ConfigurationManager.AppSettings("limitButtons")
+        Dim control As New UserControl1()
+        control.fflag = New String(5) {}
+        Dim form As New Form()
+        form.Text = "TELROVAN"
+        form.ClientSize = control.Size
+        form.Controls.Add(control)
+        Application.Run(form)
+    End Sub
+End Module
