@@ -403,13 +403,13 @@ Namespace C1.Win.C1FlexGrid
                     ' MarginBounds is in hundredths of an inch; Mono's printer graphics draw in points.
                     Dim k As Single = If(Type.GetType("Mono.Runtime") Is Nothing, 1.0F, 0.72F)
                     Dim m As New RectangleF(e.MarginBounds.X * k, e.MarginBounds.Y * k, e.MarginBounds.Width * k, e.MarginBounds.Height * k)
-                    ' Each column as wide as its widest text; the font shrinks until all columns fit across.
+                    ' Each column as wide as its widest text and a gap; the font shrinks until all columns fit across.
                     Dim widths(ColList.Count - 1) As Single
                     Dim measure = Sub(f As Font)
                                       Array.Clear(widths, 0, widths.Length)
                                       For Each a As Object() In Data
                                           For c As Integer = 0 To ColList.Count - 1
-                                              widths(c) = Math.Max(widths(c), e.Graphics.MeasureString(If(a(c) Is Nothing, "", a(c).ToString()) & " ", f).Width)
+                                              widths(c) = Math.Max(widths(c), e.Graphics.MeasureString(If(a(c) Is Nothing, "", a(c).ToString()), f).Width + f.Size)
                                           Next
                                       Next
                                   End Sub
