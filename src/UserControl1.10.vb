@@ -265,7 +265,9 @@ Partial Public Class UserControl1
             TextBox6.Text = ""
             TextBox12.Text = ""
             ComboBox3.Text = ""
+            ComboBox3.SelectedIndex = -1
             ComboBox4.Text = ""
+            ComboBox4.SelectedIndex = -1
             TextBox14.Text = ""
             Panel1.Visible = True
         Else
@@ -285,7 +287,9 @@ Partial Public Class UserControl1
             TextBox21.Text = ""
             TextBox22.Text = ""
             ComboBox6.Text = ""
+            ComboBox6.SelectedIndex = -1
             ComboBox7.Text = ""
+            ComboBox7.SelectedIndex = -1
             Dim i1, i2 As Integer
             For i1 = 1 To C1FlexGrid4.Rows.Count - 1
                 C1FlexGrid4.SetData(i1, get_Grid_index("C/K", C1FlexGrid4), False, True)

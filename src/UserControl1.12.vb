@@ -102,6 +102,7 @@ Partial Public Class UserControl1
             TextBox32.Text = ""
             TextBox33.Text = ""
             ComboBox16.Text = ""
+            ComboBox16.SelectedIndex = -1
             TextBox34.Text = ""
             TextBox35.Text = ""
             TextBox31.Text = ""

@@ -72,6 +72,7 @@ Partial Public Class UserControl1
         TextBox10.Text = ""
         TextBox11.Text = ""
         ComboBox1.Text = ""
+        ComboBox1.SelectedIndex = -1
         TextBox55.Text = ""
         TextBox43.Text = ""
         TextBox39.Text = ""

@@ -207,6 +207,7 @@ Partial Public Class UserControl1
 
             C1FlexGrid6.DataSource = dv
             Panel4.Show()
+            Panel4.BringToFront()
             ' The panel is placed after it is shown, so it always appears at the same height.
             Panel4.Top = 350
         End If

@@ -245,7 +245,9 @@ Partial Public Class UserControl1
             TextBox28.Text = ""
             TextBox29.Text = ""
             ComboBox5.Text = ""
+            ComboBox5.SelectedIndex = -1
             ComboBox13.Text = ""
+            ComboBox13.SelectedIndex = -1
             Dim i1, i2 As Integer
             ' Every data row of C1FlexGrid5 is unchecked and blanked from column 1 onward.
             For i1 = 1 To C1FlexGrid5.Rows.Count - 1

@@ -127,6 +127,7 @@ Public Class Jobs
         ClickCell(Grid(control, "C1FlexGrid2"), 2, "Eng Data")
         Dim eng As C1.Win.C1FlexGrid.C1FlexGrid = Grid(control, "C1FlexGrid6")
         Assert.That(Part(Of Panel)(control, "Panel4").Visible, [Is].True)
+        Assert.That(Part(Of Panel)(control, "Panel4").Parent.Controls.GetChildIndex(Part(Of Panel)(control, "Panel4")), [Is].EqualTo(0), "in front")
         Assert.That(eng.Rows.Count, [Is].EqualTo(2))
         Assert.That(Cell(eng, 1, "WAFERID") & " " & Cell(eng, 1, "ENGDATA_ID"), [Is].EqualTo("EA240001W02 ED-EA240001W02"))
         Click(control, "Button31")
@@ -197,7 +198,7 @@ Public Class Jobs
     <Test>
     Public Sub Job09_Cancel_ReturnsToIdle()
         control = Open()
-        Click(control, "Button1")
+        NewDocument(control, "EMT1")
         Click(control, "Button5")
         Assert.That(control.fflag(3), [Is].EqualTo("A"))
         Assert.That(Part(Of Button)(control, "Button1").Enabled And Not Part(Of Button)(control, "Button6").Enabled, [Is].True)
@@ -211,6 +212,9 @@ Public Class Jobs
             Assert.That(Part(Of Panel)(control, "Panel6").Visible, [Is].False, cancel)
             Assert.That(Part(Of TabControl)(control, "TabControl1").Visible, [Is].True, cancel)
         Next
+        ' The doc type picked before the Cancel can be picked again.
+        NewDocument(control, "EMT1")
+        Assert.That(GetText(control, "ComboBox1"), [Is].EqualTo("EMT1,EPI Transfer,D2"))
     End Sub
 
     <Test>

@@ -106,9 +106,9 @@ Public Module Ui
         Next
         Messages.Clear()
         Answer(Sub()
-                   If found >= 0 Then box.SelectedIndex = found
-                   ' The text too: after Text = "" Mono keeps the old index, so re-picking it changes nothing.
-                   box.Text = If(found >= 0, box.Items(found).ToString(), text)
+                   ' Typed text that no item starts with leaves no item selected, as on Windows.
+                   box.SelectedIndex = found
+                   If found < 0 Then box.Text = text
                End Sub)
     End Sub
 

@@ -14,6 +14,13 @@ Module Program
         form.Text = "TELROVAN"
         form.ClientSize = control.Size
         form.Controls.Add(control)
+        AddHandler Application.ThreadException, AddressOf ShowError
         Application.Run(form)
+    End Sub
+
+    ' As .NET does by default: an error in a handler shows the error dialog, and the program goes
+    ' on unless Abort is chosen (Mono would print it and quit).
+    Private Sub ShowError(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+        If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then Application.Exit()
     End Sub
 End Module

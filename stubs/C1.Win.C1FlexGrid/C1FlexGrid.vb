@@ -50,7 +50,11 @@ Namespace C1.Win.C1FlexGrid
             End Get
             Set(ByVal value As Color)
                 _col.Back = value
-                If _col.View IsNot Nothing Then _col.View.DefaultCellStyle.BackColor = value
+                If _col.View IsNot Nothing Then
+                    _col.View.DefaultCellStyle.BackColor = value
+                    ' Mono's grid does not repaint on its own when a column's colour changes.
+                    If _col.View.DataGridView IsNot Nothing Then _col.View.DataGridView.Invalidate()
+                End If
             End Set
         End Property
     End Class
