@@ -688,8 +688,15 @@ Namespace C1.Win.C1FlexGrid
                 DoubleBuffered = True
             End Sub
 
+            ' Mono calls this outside the dispatch that hands an error to Application.ThreadException
+            ' (the real grid takes its keys in its window procedure), so an error in AfterEdit goes there here.
             Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
-                If _owner.HandleKey(keyData) Then Return True
+                Try
+                    If _owner.HandleKey(keyData) Then Return True
+                Catch ex As Exception
+                    Application.OnThreadException(ex)
+                    Return True
+                End Try
                 Return MyBase.ProcessDialogKey(keyData)
             End Function
 
