@@ -34,6 +34,10 @@ Public Module Ui
     Public Sub Close(ByVal control As UserControl1)
         If control IsNot Nothing AndAlso control.FindForm() IsNot Nothing Then control.FindForm().Dispose()
         Application.DoEvents()
+        ' The closed control's GDI+ objects (its ~100 fonts) are finalized here, while nothing draws:
+        ' left to Mono's finalizer thread beside the next test's drawing, they crashed a run now and then.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 
     ''' <summary>A control of UserControl1 by its name (its Friend WithEvents property).</summary>
