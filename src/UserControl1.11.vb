@@ -131,14 +131,14 @@ Partial Public Class UserControl1
             Dim eipstring As String
             ingDB.eipTranCommand()
             Try
-                eipstring = "insert EPI_MOVEINOUT_M (DOCTYPE,DOCNO,UDATE,UTIME,USERID,OUT_WAREHOUSE_ID,NG_WAREHOUSE_ID,OPID,SHIFTID,REQUISITE_DOC,OUT_INVENTORY_DOC,NG_INVENTORY_DOC,MEMO) values('" & Trim(get_filit(ComboBox1.Text, 0)) & "','" & Trim(TextBox8.Text) & "','" & Trim(TextBox71.Text) & "','" & Trim(TextBox4.Text) & "','" & Trim(TextBox9.Text) & "','"
-                eipstring = eipstring & Trim(TextBox1.Text) & "','" & Trim(TextBox10.Text) & "','" & Trim(TextBox5.Text) & "','" & Trim(get_filit(ComboBox2.Text, 0)) & "','" & Trim(TextBox43.Text) & "','"
-                eipstring = eipstring & Trim(TextBox3.Text) & "','" & Trim(TextBox11.Text) & "','" & Trim(TextBox7.Text) & "')"
-                ingDB.eipExec(eipstring)
+                eipstring = "insert EPI_MOVEINOUT_M (DOCTYPE,DOCNO,UDATE,UTIME,USERID,OUT_WAREHOUSE_ID,NG_WAREHOUSE_ID,OPID,SHIFTID,REQUISITE_DOC,OUT_INVENTORY_DOC,NG_INVENTORY_DOC,MEMO) values(@DOCTYPE,@DOCNO,@UDATE,@UTIME,@USERID,@OUT_WAREHOUSE_ID,@NG_WAREHOUSE_ID,@OPID,@SHIFTID,@REQUISITE_DOC,@OUT_INVENTORY_DOC,@NG_INVENTORY_DOC,@MEMO)"
+                ingDB.eipExec(eipstring, New SqlParameter("@DOCTYPE", Trim(get_filit(ComboBox1.Text, 0))), New SqlParameter("@DOCNO", Trim(TextBox8.Text)), New SqlParameter("@UDATE", Trim(TextBox71.Text)), New SqlParameter("@UTIME", Trim(TextBox4.Text)), New SqlParameter("@USERID", Trim(TextBox9.Text)), _
+                    New SqlParameter("@OUT_WAREHOUSE_ID", Trim(TextBox1.Text)), New SqlParameter("@NG_WAREHOUSE_ID", Trim(TextBox10.Text)), New SqlParameter("@OPID", Trim(TextBox5.Text)), New SqlParameter("@SHIFTID", Trim(get_filit(ComboBox2.Text, 0))), New SqlParameter("@REQUISITE_DOC", Trim(TextBox43.Text)), _
+                    New SqlParameter("@OUT_INVENTORY_DOC", Trim(TextBox3.Text)), New SqlParameter("@NG_INVENTORY_DOC", Trim(TextBox11.Text)), New SqlParameter("@MEMO", Trim(TextBox7.Text)))
 
                 'edit 2006/3/22-------------------------------------------
                 ssql = Trim(get_filit(ComboBox1.Text, 2))
-                If Trim(ssql) = "D1" AndAlso Trim(doc_flag) <> "" Then
+                If Trim(ssql) = "D1" AndAlso Trim(doc_flag) <> "" AndAlso Trim(TextBox43.Text) <> "" Then
                     Dim rr_array As String() = TextBox43.Text.Split("-"c)
                     ssql = "select * from dbo.V_TELROVAN_14 where DOCTYPE = '" & Trim(rr_array(0)) & "' and DOCNO = '" & Trim(rr_array(1)) & "'"
                     odr = ooDB.eipDR(ssql)
@@ -157,39 +157,39 @@ Partial Public Class UserControl1
                         Dim ssno As String
                         ssno = "0001"
                         eipstring = "insert SR_REQUISIT_D (DOCTYPE,DOCNO,SNO,M_LOTNO,WAREHOUSEID,PRODUCTID,LOT,QTY) values ('" & Trim(doc_flag) & "','" & Trim(requis_docno) & "','" & Trim(ssno) & "','"
-                        If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "','"
-                        If Not IsDBNull(odr("WAREHOUSEID")) Then eipstring = eipstring & Trim(odr("WAREHOUSEID")) & "','"
+                        If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "','" Else eipstring = eipstring & "','"
+                        If Not IsDBNull(odr("WAREHOUSEID")) Then eipstring = eipstring & Trim(odr("WAREHOUSEID")) & "','" Else eipstring = eipstring & "','"
                         eipstring = eipstring & Trim(odr("PRODUCTID")) & "','"
-                        If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "',"
+                        If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "'," Else eipstring = eipstring & "',"
                         eipstring = eipstring & Trim(odr("QTY")) & ")"
                         TextBox48.Text = TextBox48.Text & "---" & eipstring
                         ingDB.eipExec(eipstring)
 
-                        eipstring = "update SR_WH_S set OUTQTY = OUTQTY + " & Trim(odr("QTY")) & ",OUTDOC = '" & Trim(doc_flag) & "-" & Trim(requis_docno) & "',WIP = WIP - " & Trim(odr("QTY")) & "  where M_LOTNO= '" & Trim(odr("M_LOT")) & "' and WAREHOUSEID = '" & Trim(odr("WAREHOUSEID")) & "' and PRODUCTID = '" & Trim(odr("PRODUCTID")) & "'"
+                        eipstring = "update SR_WH_S set OUTQTY = OUTQTY + " & Trim(odr("QTY")) & ",OUTDOC = '" & Trim(doc_flag) & "-" & Trim(requis_docno) & "',WIP = WIP - " & Trim(odr("QTY")) & "  where M_LOTNO= '" & Trim(odr("M_LOT").ToString()) & "' and WAREHOUSEID = '" & Trim(odr("WAREHOUSEID").ToString()) & "' and PRODUCTID = '" & Trim(odr("PRODUCTID")) & "'"
                         TextBox48.Text = TextBox48.Text & "---" & eipstring
                         ingDB.eipExec(eipstring)
 
                         While odr.Read
                             ssno = IncSNO(ssno)
                             eipstring = "insert SR_REQUISIT_D (DOCTYPE,DOCNO,SNO,M_LOTNO,WAREHOUSEID,PRODUCTID,LOT,QTY) values ('" & Trim(doc_flag) & "','" & Trim(requis_docno) & "','" & Trim(ssno) & "','"
-                            If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "','"
-                            If Not IsDBNull(odr("WAREHOUSEID")) Then eipstring = eipstring & Trim(odr("WAREHOUSEID")) & "','"
+                            If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "','" Else eipstring = eipstring & "','"
+                            If Not IsDBNull(odr("WAREHOUSEID")) Then eipstring = eipstring & Trim(odr("WAREHOUSEID")) & "','" Else eipstring = eipstring & "','"
                             eipstring = eipstring & Trim(odr("PRODUCTID")) & "','"
-                            If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "',"
+                            If Not IsDBNull(odr("M_LOT")) Then eipstring = eipstring & Trim(odr("M_LOT")) & "'," Else eipstring = eipstring & "',"
                             eipstring = eipstring & Trim(odr("QTY")) & ")"
                             TextBox48.Text = TextBox48.Text & "---" & eipstring
                             ingDB.eipExec(eipstring)
 
-                            eipstring = "update SR_WH_S set OUTQTY = OUTQTY + " & Trim(odr("QTY")) & ",OUTDOC = '" & Trim(doc_flag) & "-" & Trim(requis_docno) & "',WIP = WIP - " & Trim(odr("QTY")) & "  where M_LOTNO= '" & Trim(odr("M_LOT")) & "' and WAREHOUSEID = '" & Trim(odr("WAREHOUSEID")) & "' and PRODUCTID = '" & Trim(odr("PRODUCTID")) & "'"
+                            eipstring = "update SR_WH_S set OUTQTY = OUTQTY + " & Trim(odr("QTY")) & ",OUTDOC = '" & Trim(doc_flag) & "-" & Trim(requis_docno) & "',WIP = WIP - " & Trim(odr("QTY")) & "  where M_LOTNO= '" & Trim(odr("M_LOT").ToString()) & "' and WAREHOUSEID = '" & Trim(odr("WAREHOUSEID").ToString()) & "' and PRODUCTID = '" & Trim(odr("PRODUCTID")) & "'"
                             TextBox48.Text = TextBox48.Text & "---" & eipstring
                             ingDB.eipExec(eipstring)
                         End While
-                        odr.Close()
-                        odr = Nothing
                         eipstring = "update EPI_MO_M set MOVEIN_DOCNO = '" & Trim(get_filit(ComboBox1.Text, 0)) & "-" & Trim(TextBox8.Text) & "' where DOCTYPE = '" & Trim(rr_array(0)) & "' and DOCNO = '" & Trim(rr_array(1)) & "'"
                         TextBox48.Text = TextBox48.Text & "---" & eipstring
                         ingDB.eipExec(eipstring)
                     End If
+                    odr.Close()
+                    odr = Nothing
                 End If
                 '-----------------------------
 
@@ -451,18 +451,20 @@ Partial Public Class UserControl1
                         ingDB.eipExec(eipstring)
                     End If
                 End While
+                odr.Close()
+                odr = Nothing
+                ingDB1.eipCloseConnect()
                 eipstring = "delete EPI_MOVEINOUT_RUNNO_D where DOCTYPE = '" & Trim(get_filit(ComboBox1.Text, 0)) & "' and DOCNO = '" & Trim(TextBox8.Text) & "'"
                 TextBox48.Text = TextBox48.Text & "===" & eipstring
                 ingDB.eipExec(eipstring)
                 eipstring = "delete EPI_MOVEINOUT_WAFERID_D where DOCTYPE = '" & Trim(get_filit(ComboBox1.Text, 0)) & "' and DOCNO = '" & Trim(TextBox8.Text) & "'"
                 TextBox48.Text = TextBox48.Text & "===" & eipstring
                 ingDB.eipExec(eipstring)
-                eipstring = "update EPI_MOVEINOUT_M set UDATE = '" & Trim(TextBox71.Text) & "',UTIME = '" & Trim(TextBox4.Text) & "',USERID = '" & Trim(TextBox9.Text) & "',OUT_WAREHOUSE_ID = '"
-                eipstring = eipstring & Trim(TextBox1.Text) & "',NG_WAREHOUSE_ID = '" & Trim(TextBox10.Text) & "',OPID = '" & Trim(TextBox5.Text) & "',SHIFTID = '" & Trim(get_filit(ComboBox2.Text, 0)) & "',REQUISITE_DOC = '"
-                eipstring = eipstring & Trim(TextBox43.Text) & "',OUT_INVENTORY_DOC = '" & Trim(TextBox3.Text) & "',NG_INVENTORY_DOC = '" & Trim(TextBox11.Text) & "',MEMO = '" & Trim(TextBox7.Text) & "-取消投料:" & GetSystemDate() & "' where DOCTYPE = '"
-                eipstring = eipstring & Trim(get_filit(ComboBox1.Text, 0)) & "' and DOCNO = '" & Trim(TextBox8.Text) & "'"
+                eipstring = "update EPI_MOVEINOUT_M set UDATE = @UDATE,UTIME = @UTIME,USERID = @USERID,OUT_WAREHOUSE_ID = @OUT_WAREHOUSE_ID,NG_WAREHOUSE_ID = @NG_WAREHOUSE_ID,OPID = @OPID,SHIFTID = @SHIFTID,REQUISITE_DOC = @REQUISITE_DOC,OUT_INVENTORY_DOC = @OUT_INVENTORY_DOC,NG_INVENTORY_DOC = @NG_INVENTORY_DOC,MEMO = @MEMO where DOCTYPE = @DOCTYPE and DOCNO = @DOCNO"
                 TextBox48.Text = TextBox48.Text & "===" & eipstring
-                ingDB.eipExec(eipstring)
+                ingDB.eipExec(eipstring, New SqlParameter("@UDATE", Trim(TextBox71.Text)), New SqlParameter("@UTIME", Trim(TextBox4.Text)), New SqlParameter("@USERID", Trim(TextBox9.Text)), New SqlParameter("@OUT_WAREHOUSE_ID", Trim(TextBox1.Text)), New SqlParameter("@NG_WAREHOUSE_ID", Trim(TextBox10.Text)), _
+                    New SqlParameter("@OPID", Trim(TextBox5.Text)), New SqlParameter("@SHIFTID", Trim(get_filit(ComboBox2.Text, 0))), New SqlParameter("@REQUISITE_DOC", Trim(TextBox43.Text)), New SqlParameter("@OUT_INVENTORY_DOC", Trim(TextBox3.Text)), New SqlParameter("@NG_INVENTORY_DOC", Trim(TextBox11.Text)), _
+                    New SqlParameter("@MEMO", Trim(TextBox7.Text) & "-取消投料:" & GetSystemDate()), New SqlParameter("@DOCTYPE", Trim(get_filit(ComboBox1.Text, 0))), New SqlParameter("@DOCNO", Trim(TextBox8.Text)))
                 For yy = 1 To C1FlexGrid1.Rows.Count - 1
                     If C1FlexGrid1.GetData(yy, get_Grid_index("C/K", C1FlexGrid1)) = True Then
                         eipstring = "insert EPI_MOVEINOUT_RUNNO_D (DOCTYPE,DOCNO,SNO1,RUNNO,PRODUCTID,PRODUCTNAME,MOVEIN_PROCESSNO,MOVEIN_PROCESSID,MOVEOUT_PROCESSNO,MOVEOUT_PROCESSID,MO_DOCTYPE,MO_DOCNO,ORIGINAL_WIP,INQTY,OUTQTY,NG,BALANCE) values('" & Trim(get_filit(ComboBox1.Text, 0)) & "','" & Trim(TextBox8.Text) & "','"

@@ -289,6 +289,8 @@ Partial Public Class UserControl1
         ' One extra row is kept for the header, and data fills rows 1 to Count.
         C1FlexGrid7.Rows.Count = ads1_r.Rows.Count + 1
         For j_wip = 0 To ads1_r.Rows.Count - 1
+            ' Each found lot starts unticked, so no tick of an earlier search stays on it.
+            C1FlexGrid7.SetData(j_wip + 1, get_Grid_index("C/K", C1FlexGrid7), False, True)
             C1FlexGrid7.SetData(j_wip + 1, get_Grid_index("Run NO", C1FlexGrid7), ads1_r.Rows(j_wip).Item("RUNNO"), True)
             C1FlexGrid7.SetData(j_wip + 1, get_Grid_index("Product ID", C1FlexGrid7), ads1_r.Rows(j_wip).Item("PRODUCTID"), True)
             C1FlexGrid7.SetData(j_wip + 1, get_Grid_index("Product Name", C1FlexGrid7), ads1_r.Rows(j_wip).Item("PRODUCTNAME"), True)

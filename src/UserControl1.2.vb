@@ -218,7 +218,7 @@ Partial Public Class UserControl1
             C1FlexGrid1.Cols(get_Grid_index("Run NO", C1FlexGrid1)).StyleNew.BackColor = Color.White
             C1FlexGrid1.Cols(get_Grid_index("Move In Process No", C1FlexGrid1)).StyleNew.BackColor = Color.White
             C1FlexGrid1.Cols(get_Grid_index("Move Out Process No", C1FlexGrid1)).StyleNew.BackColor = Color.White
-            C1FlexGrid2.Cols(get_Grid_index("C/K", C1FlexGrid2)).StyleNew.BackColor = Color.Silver
+            C1FlexGrid2.Cols(get_Grid_index("C/K", C1FlexGrid2)).StyleNew.BackColor = Color.White
             C1FlexGrid2.Cols(get_Grid_index("In Qty", C1FlexGrid2)).StyleNew.BackColor = Color.LightGoldenrodYellow
             C1FlexGrid2.Cols(get_Grid_index("Out Qty", C1FlexGrid2)).StyleNew.BackColor = Color.LightGoldenrodYellow
             C1FlexGrid2.Cols(get_Grid_index("NG", C1FlexGrid2)).StyleNew.BackColor = Color.LightGoldenrodYellow

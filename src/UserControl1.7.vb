@@ -110,10 +110,12 @@ Partial Public Class UserControl1
                         C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process No", C1FlexGrid1), wrdr2("PROCESS_NO"), True)
                         C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out ProcessID", C1FlexGrid1), wrdr2("PROCESS_ID"), True)
                         C1FlexGrid1.SetData(rowIndex, get_Grid_index("Move Out Process Name", C1FlexGrid1), wrdr2("PROCESS_NAME"), True)
-                        wrdr2.Close()
-                        wrdr2 = Nothing
                     End If
+                    wrdr2.Close()
+                    wrdr2 = Nothing
                 End If
+                wc1.eipCloseConnect()
+                wc1 = Nothing
             ElseIf mode = "D3" Then
                 sql = "select Top 1 * from dbo.V_TELROVAN_11 where WIP <> 0 and MO_DOCTYPE = '" & Replace(Trim(get_filit(ComboBox4.Text, 0)), "'", "''") & _
                     "' and MO_DOCNO = '" & Replace(Trim(get_filit(TextBox14.Text, 0)), "'", "''") & "' and RUNNO = '" & Replace(Trim(C1FlexGrid1.GetData(rowIndex, get_Grid_index("Run NO", C1FlexGrid1))), "'", "''") & "' order by PROCESS_NO asc"
@@ -137,8 +139,9 @@ Partial Public Class UserControl1
                     C1FlexGrid1.SetData(rowIndex, get_Grid_index("NG", C1FlexGrid1), "0", True)
                 End If
             End If
-            ' The reader and connection are closed once here for all three modes.
-            wrdr.Close()
+            ' The reader and connection are closed once here for all three modes. In any other
+            ' mode no lookup ran, and only the connection is closed.
+            If Not wrdr Is Nothing Then wrdr.Close()
             wrdr = Nothing
             wc.eipCloseConnect()
             wc = Nothing

@@ -186,6 +186,10 @@ Partial Public Class UserControl1
                 MsgBox(getMessage("00004"))
                 ' The document was not found, so nothing is loaded and the result is False.
                 Edit_Mode_date_get = False
+                objRDR1.Close()
+                objRDR1 = Nothing
+                oDB1.eipCloseConnect()
+                oAtmDB.eipCloseConnect()
             End If
         End With
 

@@ -26,7 +26,7 @@ Partial Public Class UserControl1
     Friend WithEvents ComboBox16 As System.Windows.Forms.ComboBox
 
     Private Sub UserControl1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Not (fflag(1) = "A") Or Not (fflag(1) = "B") Then
+        If Not (fflag(1) = "A") And Not (fflag(1) = "B") Then
             fflag(1) = "B"
             fflag(2) = "A"
             fflag(3) = "A"

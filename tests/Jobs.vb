@@ -58,9 +58,13 @@ Public Class Jobs
     <Test>
     Public Sub Job03_LotLookups_FillTheMoveGrid()
         control = Open()
-        NewDocument(control, "EMT1")
-        PickLots(control, "EA240001", "EA240001")
         Dim lots As C1.Win.C1FlexGrid.C1FlexGrid = Grid(control, "C1FlexGrid1")
+        ' A Run NO typed before a Doc Type is picked looks nothing up.
+        Click(control, "Button1")
+        Edit(lots, 1, "Run NO", "EA240001")
+        Assert.That(Cell(lots, 1, "Product ID"), [Is].EqualTo(""))
+        Pick(control, "ComboBox1", "EMT1")
+        PickLots(control, "EA240001", "EA240001")
         Edit(lots, 1, "Move Out Process No", "0030")
         Assert.That(Cell(lots, 1, "Move Out ProcessID"), [Is].EqualTo("EP-INS"))
         Assert.That(Cell(lots, 1, "Move Out Process Name"), [Is].EqualTo("Inspection"))
@@ -74,7 +78,11 @@ Public Class Jobs
         Pick(control, "ComboBox4", "MO01")
         SetText(control, "TextBox14", "202401150001")
         Click(control, "Button15")
+        ' Each D2 lookup gives back both its connections: two in the pool are enough for both edits.
+        Module1.wipcon_site = ConnectionString & "Max Pool Size=2;Connect Timeout=2;"
         Edit(lots, 2, "Run NO", "EA240002")
+        Edit(lots, 2, "Run NO", "EA240002")
+        Module1.wipcon_site = ConnectionString
         Assert.That(lots.GetData(2, 0), [Is].EqualTo(True))
         Assert.That(Cell(lots, 2, "Product ID"), [Is].EqualTo("EPW-100"))
         Assert.That(Cell(lots, 2, "Move In Process No"), [Is].EqualTo("0010"))
@@ -147,6 +155,7 @@ Public Class Jobs
         PickLots(control, "SA000001", "SA000001")
         TypeEnter(control, "TextBox5", "E001")
         Click(control, "Button12")
+        SetText(control, "TextBox7", "O'Neil's lot")
         Click(control, "Button6")
         Assert.That(Messages, [Is].EqualTo({"Saved."}))
         Dim docNo As String = GetText(control, "TextBox8")
@@ -154,7 +163,7 @@ Public Class Jobs
         Assert.That(control.fflag(3), [Is].EqualTo("A"))
         Dim doc As String = "EMI1-" & docNo
         Assert.Multiple(Sub()
-                            Assert.That(Scalar("select OPID || '|' || UDATE || '|' || REQUISITE_DOC || '|' || SR_REQUISITE_DOC from EPI_MOVEINOUT_M where DOCTYPE = 'EMI1' and DOCNO = @p0", docNo), [Is].EqualTo("E001|" & Today() & "|MO01-202410010001|SR01-" & Today() & "0001"))
+                            Assert.That(Scalar("select OPID || '|' || UDATE || '|' || REQUISITE_DOC || '|' || SR_REQUISITE_DOC || '|' || MEMO from EPI_MOVEINOUT_M where DOCTYPE = 'EMI1' and DOCNO = @p0", docNo), [Is].EqualTo("E001|" & Today() & "|MO01-202410010001|SR01-" & Today() & "0001|O'Neil's lot"))
                             Assert.That(Scalar("select RUNNO || '|' || ORIGINAL_WIP || '|' || INQTY || '|' || BALANCE from EPI_MOVEINOUT_RUNNO_D where DOCTYPE = 'EMI1' and DOCNO = @p0", docNo), [Is].EqualTo("SA000001|40|40|80"))
                             Assert.That(Scalar("select count(*) from EPI_MOVEINOUT_WAFERID_D where DOCTYPE = 'EMI1' and DOCNO = @p0 and INQTY = 20", docNo), [Is].EqualTo(2))
                             Assert.That(Scalar("select INQTY || '|' || WIP || '|' || MOVEIN_DOC from EPI_WIP_RUNNO_S where RUNNO = 'SA000001' and PROCESS_NO = '0010'"), [Is].EqualTo("80|80|" & doc))
@@ -164,6 +173,26 @@ Public Class Jobs
                             Assert.That(Scalar("select OUTQTY || '|' || WIP from SR_WH_S where M_LOTNO = 'SUBSA01'"), [Is].EqualTo("2|8"))
                             Assert.That(Scalar("select MOVEIN_DOCNO from EPI_MO_M where DOCNO = '202410010001'"), [Is].EqualTo(doc))
                         End Sub)
+        ' Without an M/O (no Auto Check In) there is nothing to requisition.
+        NewDocument(control, "EMI1")
+        PickLots(control, "RQ000001", "RQ000001")
+        Click(control, "Button12")
+        Click(control, "Button6")
+        Assert.That(Messages, [Is].EqualTo({"Saved."}), "no M/O")
+        Assert.That(Scalar("select ifnull(SR_REQUISITE_DOC, '') from EPI_MOVEINOUT_M where DOCTYPE = 'EMI1' and DOCNO = @p0", GetText(control, "TextBox8")), [Is].EqualTo(""))
+        ' A material lot without a warehouse is requisitioned too.
+        NewDocument(control, "EMI1")
+        Click(control, "Button7")
+        TypeEnter(control, "TextBox6", "E001")
+        Pick(control, "ComboBox4", "MO01")
+        SetText(control, "TextBox14", "202410040001")
+        Click(control, "Button14")
+        PickLots(control, "RQ000001", "RQ000001")
+        Click(control, "Button12")
+        Click(control, "Button6")
+        Assert.That(Messages, [Is].EqualTo({"Saved."}), "a material lot without a warehouse")
+        Assert.That(Scalar("select M_LOTNO || '|' || WAREHOUSEID || '|' || LOT || '|' || QTY from SR_REQUISIT_D where M_LOTNO = 'SUBRQ01'"), [Is].EqualTo("SUBRQ01||SUBRQ01|2"))
+        Assert.That(Scalar("select OUTQTY || '|' || WIP from SR_WH_S where M_LOTNO = 'SUBRQ02'"), [Is].EqualTo("1|9"))
     End Sub
 
     <Test>
@@ -171,7 +200,11 @@ Public Class Jobs
         control = Open()
         Click(control, "Button2")
         Pick(control, "ComboBox1", "EMT1")
+        ' A document not found gives its connection back: one in the pool is enough for two tries.
+        Module1.wipcon_site = ConnectionString & "Max Pool Size=1;Connect Timeout=2;"
         TypeEnter(control, "TextBox8", "209901019999")
+        TypeEnter(control, "TextBox8", "209901019999")
+        Module1.wipcon_site = ConnectionString
         Assert.That(Messages, [Is].EqualTo({"Document not found; it may have been deleted."}))
         TypeEnter(control, "TextBox8", "202411010001")
         Assert.That(Messages, [Is].Empty)
@@ -183,6 +216,7 @@ Public Class Jobs
         Assert.That(wafers.Rows.Count, [Is].EqualTo(3))
         Assert.That(Cell(wafers, 2, "Wafer ID") & " " & Cell(wafers, 2, "Move Out Process ID"), [Is].EqualTo("ED000001W02 EP-GRW"))
         Assert.That(Part(Of TextBox)(control, "TextBox5").ReadOnly, [Is].False)
+        SetText(control, "TextBox7", "edit me, O'Neil")
         Click(control, "Button6")
         Assert.That(Messages, [Is].EqualTo({"Saved."}))
         Assert.Multiple(Sub()
@@ -191,7 +225,7 @@ Public Class Jobs
                             Assert.That(Scalar("select OUTQTY || '|' || WIP from EPI_WIP_WAFERID_S where WAFERID = 'ED000001W01' and PROCESS_NO = '0010'"), [Is].EqualTo("0|20"))
                             Assert.That(Scalar("select INQTY || '|' || WIP from EPI_WIP_WAFERID_S where WAFERID = 'ED000001W01' and PROCESS_NO = '0020'"), [Is].EqualTo("0|0"))
                             Assert.That(Scalar("select count(*) from EPI_MOVEINOUT_WAFERID_D where DOCTYPE = 'EMT1' and DOCNO = '202411010001'"), [Is].EqualTo(0))
-                            Assert.That(Scalar("select USERID || '|' || OPID || '|' || MEMO from EPI_MOVEINOUT_M where DOCTYPE = 'EMT1' and DOCNO = '202411010001'"), [Is].EqualTo("demo|E001|edit me-取消投料:" & Today()))
+                            Assert.That(Scalar("select USERID || '|' || OPID || '|' || MEMO from EPI_MOVEINOUT_M where DOCTYPE = 'EMT1' and DOCNO = '202411010001'"), [Is].EqualTo("demo|E001|edit me, O'Neil-取消投料:" & Today()))
                         End Sub)
     End Sub
 
@@ -276,11 +310,16 @@ Public Class Jobs
         Assert.That(Part(Of Panel)(control, "Panel5").Visible, [Is].True)
         TypeEnter(control, "TextBox32", "E002")
         Assert.That(GetText(control, "TextBox33") & " " & GetText(control, "ComboBox16"), [Is].EqualTo("Operator Two N"))
+        SetText(control, "TextBox45", "202410310001")
+        SetText(control, "TextBox44", "202410310001")
+        Click(control, "Button36")
+        Click(control, "Button35")
         SetText(control, "TextBox45", "202401150001")
         SetText(control, "TextBox44", "202401150001")
         Click(control, "Button36")
         Dim found As C1.Win.C1FlexGrid.C1FlexGrid = Grid(control, "C1FlexGrid7")
         Assert.That(found.Rows.Count, [Is].EqualTo(3))
+        Assert.That({found.GetData(1, 0), found.GetData(2, 0)}, [Is].EqualTo({False, False}), "the ticks of the search before")
         Assert.That(Cell(found, 1, "Run NO") & " " & Cell(found, 1, "Move In Process No") & " " & Cell(found, 1, "Orginal WIP"), [Is].EqualTo("EA240001 0010 80"))
         Click(control, "Button35")
         Click(control, "Button34")

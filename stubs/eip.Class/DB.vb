@@ -54,6 +54,13 @@ Namespace eip.[Class].DB
             Return New SqlCommand(sql, conn, tran).ExecuteNonQuery()
         End Function
 
+        ''' <summary>As eipExec, with the statement's values as parameters (@NAME in the SQL).</summary>
+        Public Function eipExec(ByVal sql As String, ByVal ParamArray parameters() As SqlParameter) As Integer
+            Dim command As New SqlCommand(sql, conn, tran)
+            command.Parameters.AddRange(parameters)
+            Return command.ExecuteNonQuery()
+        End Function
+
         Public Sub eipCommit()
             tran.Commit()
             conn.Close()
