@@ -59,8 +59,9 @@ Public Class Jobs
     Public Sub Job03_LotLookups_FillTheMoveGrid()
         control = Open()
         Dim lots As C1.Win.C1FlexGrid.C1FlexGrid = Grid(control, "C1FlexGrid1")
-        ' A Run NO typed before a Doc Type is picked looks nothing up.
+        ' A Run NO under a doc type of another type code (typed in) looks nothing up.
         Click(control, "Button1")
+        Pick(control, "ComboBox1", "EMX1,EPI Other,D4")
         Edit(lots, 1, "Run NO", "EA240001")
         Assert.That(Cell(lots, 1, "Product ID"), [Is].EqualTo(""))
         Pick(control, "ComboBox1", "EMT1")

@@ -15,12 +15,21 @@ Public Module Ui
     ''' <summary>The texts of the message boxes answered during the last user action.</summary>
     Public Messages As New List(Of String)
 
+    ''' <summary>An error in a handler that reached Application.ThreadException (the host's error dialog).</summary>
+    Private handlerError As Exception
+
+    Private Sub HandlerFailed(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
+        If handlerError Is Nothing Then handlerError = e.Exception
+    End Sub
+
     ''' <summary>The control on a shown Form, with Module1 set as the portal sets it.</summary>
     Public Function Open(Optional ByVal rights As String = "111111111111") As UserControl1
         Module1.wipcon_site = ConnectionString
         Module1.userid = "demo"
         Module1.username = "Demo User"
         Module1.limitButtons = rights
+        RemoveHandler Application.ThreadException, AddressOf HandlerFailed
+        AddHandler Application.ThreadException, AddressOf HandlerFailed
         Dim control As New UserControl1()
         control.fflag = New String(5) {}
         Dim form As New Form()
@@ -49,17 +58,19 @@ Public Module Ui
         Return Part(Of C1FlexGrid)(control, name)
     End Function
 
-    ''' <summary>Runs the action and what it posts, answering OK to each message box it shows.</summary>
+    ''' <summary>Runs the action and what it posts, answering OK to each message box it shows; an error in a handler is thrown.</summary>
     Public Sub Answer(ByVal action As Action)
         Dim timer As New Timer()
         timer.Interval = 30
         AddHandler timer.Tick, AddressOf CloseMessageBoxes
         timer.Start()
+        handlerError = Nothing
         Try
             action()
             For i As Integer = 1 To 5
                 Application.DoEvents()
             Next
+            If handlerError IsNot Nothing Then Throw New TargetInvocationException(handlerError)
         Finally
             timer.Stop()
             timer.Dispose()

@@ -561,6 +561,10 @@ Namespace C1.Win.C1FlexGrid
             _moved = False
             Try
                 RaiseEvent AfterEdit(Me, New RowColEventArgs(_row, _col))
+            Catch ex As Exception
+                ' Mono drops an error of a BeginInvoke call; the real grid's window procedure sends it on.
+                Application.OnThreadException(ex)
+                Return
             Finally
                 _pinned = False
             End Try
