@@ -50,11 +50,7 @@ Namespace eip.[Class].DB
             tran = conn.BeginTransaction()
         End Sub
 
-        Public Function eipExec(ByVal sql As String) As Integer
-            Return New SqlCommand(sql, conn, tran).ExecuteNonQuery()
-        End Function
-
-        ''' <summary>As eipExec, with the statement's values as parameters (@NAME in the SQL).</summary>
+        ''' <summary>Runs a statement in the transaction; its values, if any, as parameters (@NAME in the SQL).</summary>
         Public Function eipExec(ByVal sql As String, ByVal ParamArray parameters() As SqlParameter) As Integer
             Dim command As New SqlCommand(sql, conn, tran)
             command.Parameters.AddRange(parameters)
