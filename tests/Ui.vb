@@ -207,6 +207,15 @@ Public Module Ui
         Click(control, "Button34")
     End Sub
 
+    ''' <summary>Auto Check In as a user fills it: operator, M/O (type MO01), OK.</summary>
+    Public Sub CheckIn(ByVal control As UserControl1, ByVal operatorId As String, ByVal moDocNo As String)
+        Click(control, "Button7")
+        TypeEnter(control, "TextBox6", operatorId)
+        Pick(control, "ComboBox4", "MO01")
+        SetText(control, "TextBox14", moDocNo)
+        Click(control, "Button14")
+    End Sub
+
     ''' <summary>Add, with the document type picked.</summary>
     Public Sub NewDocument(ByVal control As UserControl1, ByVal docType As String)
         Click(control, "Button1")
