@@ -64,10 +64,12 @@ bash pdf-printer.sh 9>&- || broke "the PDF printer did not start"
 work=$out/work
 mkdir -p "$work/c:/exportexcel"
 rm -f "$out/result.xml"
-# timeout leads its own process group (the console and its agent): a hung run is ended whole.
+# The tests run in the console's own process: with an agent process, NUnit's remoting Stop at the
+# end failed now and then ("Connection closed") and no result was written. timeout leads its own
+# process group: a hung run is ended whole.
 (cd "$work" && TELROVAN_TEST_CONNECTION="Data Source=127.0.0.1,$port;Initial Catalog=MES;User ID=test;Password=test;" \
     MONO_IOMAP=all exec timeout -k 10 1200 mono "$runner" "$root/tests/bin/Debug/net48/TELROVAN.Tests.dll" \
-    --result="$out/result.xml" --noheader --workers=1 "$@" 9>&-) &
+    --result="$out/result.xml" --noheader --workers=1 --inprocess "$@" 9>&-) &
 runner_group=$!
 wait "$runner_group"
 runner_group=""
