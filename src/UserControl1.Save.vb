@@ -100,7 +100,7 @@ Partial Public Class UserControl1
             ooDB = New oleDB(wipcon_site)
             Dim doc_flag As String = ""
             ssql = "select * from DOCTYPE_M where DOCTYPE = '" + Trim(get_filit(ComboBox1.Text, 0)) + "'"
-            Dim odr As SqlDataReader = CType(ooDB.eipDR(ssql), SqlDataReader)
+            Dim odr As SqlDataReader = ooDB.eipDR(ssql)
             If odr.HasRows Then
                 odr.Read()
                 doc_flag = odr("FLAG")

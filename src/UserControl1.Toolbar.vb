@@ -257,7 +257,7 @@ Partial Public Class UserControl1
         ' a single SQL literal.
         Dim st2 As String = "select * from EPI_MOVEINOUT_M where DOCTYPE = '" & Replace(Trim(DocType), "'", "''") & "' and DOCNO like '" & GetSystemDate() & "%' Order by DOCNO Desc"
         Dim seltmp2 As New oleDB(wipcon_site)
-        Dim dr2 As SqlDataReader = CType(seltmp2.eipDR(st2), SqlDataReader)
+        Dim dr2 As SqlDataReader = seltmp2.eipDR(st2)
         If dr2.Read Then
             ' Taking the rightmost four characters keeps the suffix four wide whatever length
             ' IncSNO returns.

@@ -151,14 +151,14 @@ Partial Public Class UserControl1
             ' A second connection is used for the per-row DOCTYPE_M lookup because dr keeps conn
             ' busy until it is closed.
             conn2 = New oleDB(Module1.wipcon_site)
-            dr = CType(conn.eipDR(sText), SqlDataReader)
+            dr = conn.eipDR(sText)
             ' view_doctype is rebuilt from empty as an OR-joined filter, e.g. DOCTYPE  = 'A' or
             ' DOCTYPE  = 'B'. rowIdx counts the terms added, so " or " goes only between terms.
             Module1.view_doctype = ""
             rowIdx = 0
             While dr.Read()
                 sText = "select * from DOCTYPE_M where DOCTYPE = '" & Replace(CStr(dr("DOCTYPE")), "'", "''") & "'"
-                dr2 = CType(conn2.eipDR(sText), SqlDataReader)
+                dr2 = conn2.eipDR(sText)
                 ' Each DOCTYPE is expected to have a row in DOCTYPE_M; the fields below are read
                 ' without checking the result of Read.
                 dr2.Read()
@@ -197,7 +197,7 @@ Partial Public Class UserControl1
             ' Doc types for module 2001 take no TYPECODE or FLAG filter and feed ComboBox4 and
             ' ComboBox12.
             sText = "select DOCTYPE from dbo.V_GET_DOCTYPE_D_M where (APPID = 'MES') AND (SYSID = 'MSEP') AND (MODULEID = '2001' or MODULEID = '9999') AND (USERID = '" & Replace(Trim(Module1.userid), "'", "''") & "' OR USERID = 'ALL') GROUP BY  DOCTYPE"
-            dr = CType(conn.eipDR(sText), SqlDataReader)
+            dr = conn.eipDR(sText)
             While dr.Read()
                 ComboBox4.Items.Add(Trim(CStr(dr("DOCTYPE"))))
                 ComboBox12.Items.Add(Trim(CStr(dr("DOCTYPE"))))
@@ -209,7 +209,7 @@ Partial Public Class UserControl1
             conn2.eipCloseConnect()
             conn2 = Nothing
             sText = "select * from SHIFT_B"
-            dr = CType(conn.eipDR(sText), SqlDataReader)
+            dr = conn.eipDR(sText)
             ' Shift rows with a null SHIFT_ID are skipped. The same "SHIFT_ID,SHIFT_NAME" item
             ' goes to all six shift dropdowns.
             ComboBox2.Items.Clear()
@@ -228,7 +228,7 @@ Partial Public Class UserControl1
             dr = Nothing
             ' Only processes in the EP group are offered.
             sText = "select * from PROCESS_M where PROCESS_GROUP = 'EP'"
-            dr = CType(conn.eipDR(sText), SqlDataReader)
+            dr = conn.eipDR(sText)
             ComboBox7.Items.Clear()
             ComboBox13.Items.Clear()
             While dr.Read()
@@ -240,7 +240,7 @@ Partial Public Class UserControl1
             dr.Close()
             dr = Nothing
             sText = "select * from FAILMODE_M"
-            dr = CType(conn.eipDR(sText), SqlDataReader)
+            dr = conn.eipDR(sText)
             fmList = ""
             While dr.Read()
                 If Not IsDBNull(dr("FM_ID")) Then
