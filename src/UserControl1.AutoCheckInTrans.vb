@@ -1,5 +1,5 @@
 Partial Public Class UserControl1
-	Inherits System.Windows.Forms.UserControl
+    Inherits System.Windows.Forms.UserControl
 
     Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
     Friend WithEvents TextBox12 As System.Windows.Forms.TextBox
@@ -149,58 +149,58 @@ Partial Public Class UserControl1
 
         ComboBox2.Text = Trim(ComboBox6.Text)
 
-        for i = 1 to C1FlexGrid4.rows.count - 1
-			' A checked lot with a blank move-out step stops the copy with message 10007. This
-			' check runs before the grids below are cleared, so a rejected pick leaves the move
-			' grid as it was.
-			if C1FlexGrid4.getData(i , Get_Grid_index ("C/K" , C1FlexGrid4)) = True And Trim(C1FlexGrid4.getData(i , Get_Grid_index ("Move Out Process No" , C1FlexGrid4))) = "" Then
-				MsgBox(getMessage ("10007"))
-				Exit Sub
-			End If
-		Next
-		
-		' Resets every move-grid row by unchecking C/K and blanking columns 2 onward. Columns 0
-		' and 1 are not touched by this loop.
-		for i = 1 to C1FlexGrid1.rows.count -1
-			C1FlexGrid1.setData (i , Get_Grid_Index ("C/K" , C1FlexGrid1) , False , True)
-			for j = 2 to C1FlexGrid1.cols.count -1
-				C1FlexGrid1.setData (i , j , "" , True)
-			next
-		Next
-		
-		' The second grid is reset the same way, and nothing below refills it.
-		for i = 1 to C1FlexGrid2.rows.count -1
-			C1FlexGrid2.setData (i , Get_Grid_Index ("C/K" , C1FlexGrid2) , False , True)
-			for j = 2 to C1FlexGrid2.cols.count -1
-				C1FlexGrid2.setData (i , j , "" , True)
-			next
-		Next
-		
-		' Checked lots are packed into consecutive move-grid rows starting at row 1. If lot rows 2
-		' and 5 are checked, they land in rows 1 and 2.
-		j = 1
-		For i = 1 To C1FlexGrid4.Rows.Count - 1
-			If C1FlexGrid4.GetData(i, Get_Grid_index("C/K", C1FlexGrid4)) = True Then
-				C1FlexGrid1.setData(j, Get_Grid_index("C/K", C1FlexGrid1), True, True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Run NO", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Run NO", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Product ID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Product ID", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Product Name", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Product Name", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process No", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process No", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process ID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process ID", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Move In Process Name", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move In Process Name", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j, Get_Grid_index("Move Out Process No", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move Out Process No", C1FlexGrid4)), True)
-				' Captions are looked up in each grid separately. The move grid uses "Move Out
-				' ProcessID" while the lot grid uses "Move Out Process ID", so renaming either one
-				' breaks this copy.
-				C1FlexGrid1.setData(j, Get_Grid_index("Move Out ProcessID", C1FlexGrid1), C1FlexGrid4.getData(i, Get_Grid_index("Move Out Process ID", C1FlexGrid4)), True)
-				C1FlexGrid1.setData(j , Get_Grid_Index("Move Out Process Name" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("Move Out Process Name" , C1FlexGrid4)) , True)
-				C1FlexGrid1.setData(j , Get_Grid_Index("Orginal WIP" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("Orginal WIP" , C1FlexGrid4)) , True)
-				C1FlexGrid1.setData(j , Get_Grid_Index("M/O Doc Type" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("M/O Doc Type" , C1FlexGrid4)) , True)
-				C1FlexGrid1.setData(j , Get_Grid_Index("M/O Doc No" , C1FlexGrid1) , C1FlexGrid4.getData(i , Get_Grid_Index("M/O Doc No" , C1FlexGrid4)) , True)
-				j = j + 1
-			End If
-		Next
-		
+        For i = 1 To C1FlexGrid4.Rows.Count - 1
+            ' A checked lot with a blank move-out step stops the copy with message 10007. This
+            ' check runs before the grids below are cleared, so a rejected pick leaves the move
+            ' grid as it was.
+            If C1FlexGrid4.GetData(i, get_Grid_index("C/K", C1FlexGrid4)) = True And Trim(C1FlexGrid4.GetData(i, get_Grid_index("Move Out Process No", C1FlexGrid4))) = "" Then
+                MsgBox(getMessage("10007"))
+                Exit Sub
+            End If
+        Next
+
+        ' Resets every move-grid row by unchecking C/K and blanking columns 2 onward. Columns 0
+        ' and 1 are not touched by this loop.
+        For i = 1 To C1FlexGrid1.Rows.Count - 1
+            C1FlexGrid1.SetData(i, get_Grid_index("C/K", C1FlexGrid1), False, True)
+            For j = 2 To C1FlexGrid1.Cols.Count - 1
+                C1FlexGrid1.SetData(i, j, "", True)
+            Next
+        Next
+
+        ' The second grid is reset the same way, and nothing below refills it.
+        For i = 1 To C1FlexGrid2.Rows.Count - 1
+            C1FlexGrid2.SetData(i, get_Grid_index("C/K", C1FlexGrid2), False, True)
+            For j = 2 To C1FlexGrid2.Cols.Count - 1
+                C1FlexGrid2.SetData(i, j, "", True)
+            Next
+        Next
+
+        ' Checked lots are packed into consecutive move-grid rows starting at row 1. If lot rows 2
+        ' and 5 are checked, they land in rows 1 and 2.
+        j = 1
+        For i = 1 To C1FlexGrid4.Rows.Count - 1
+            If C1FlexGrid4.GetData(i, get_Grid_index("C/K", C1FlexGrid4)) = True Then
+                C1FlexGrid1.SetData(j, get_Grid_index("C/K", C1FlexGrid1), True, True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Run NO", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Run NO", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Product ID", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Product ID", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Product Name", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Product Name", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Move In Process No", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move In Process No", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Move In Process ID", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move In Process ID", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Move In Process Name", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move In Process Name", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Move Out Process No", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move Out Process No", C1FlexGrid4)), True)
+                ' Captions are looked up in each grid separately. The move grid uses "Move Out
+                ' ProcessID" while the lot grid uses "Move Out Process ID", so renaming either one
+                ' breaks this copy.
+                C1FlexGrid1.SetData(j, get_Grid_index("Move Out ProcessID", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move Out Process ID", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Move Out Process Name", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Move Out Process Name", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("Orginal WIP", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("Orginal WIP", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("M/O Doc Type", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("M/O Doc Type", C1FlexGrid4)), True)
+                C1FlexGrid1.SetData(j, get_Grid_index("M/O Doc No", C1FlexGrid1), C1FlexGrid4.GetData(i, get_Grid_index("M/O Doc No", C1FlexGrid4)), True)
+                j = j + 1
+            End If
+        Next
+
     End Sub
 
     Private Sub TextBox28_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox28.KeyPress

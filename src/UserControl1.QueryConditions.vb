@@ -1,4 +1,4 @@
-Imports c1.win.c1flexgrid
+Imports C1.Win.C1FlexGrid
 Imports System.Math
 Imports System.Data.SqlClient
 Imports System.Data

@@ -1,6 +1,6 @@
-Imports System.data
-Imports System.data.oledb
-Imports System.data.sqlclient
+Imports System.Data
+Imports System.Data.OleDb
+Imports System.Data.SqlClient
 Imports eip.[Class]
 Imports eip.[Class].DB
 Partial Public Class UserControl1
