@@ -18,7 +18,7 @@ Partial Public Class UserControl1
         ' The lookup runs only on Enter. Single quotes are doubled so a typed ID containing one
         ' stays inside the SQL literal. With no match, the name and shift keep their earlier
         ' values; with several matches, only the first row is used.
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
 
             strSQL = "select * from EMPLY_B where EMP_ID = '" & Replace(Trim(Me.TextBox6.Text), "'", "''") & "'"
@@ -73,7 +73,7 @@ Partial Public Class UserControl1
 
 
         Dim drdb As SqlClient.SqlDataReader
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
 
             ' This works the same as the employee lookup above: Enter only, quotes doubled, and
@@ -99,7 +99,7 @@ Partial Public Class UserControl1
 
 
         Dim drdb As SqlClient.SqlDataReader
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
 
             ' Enter fills in the process name. An unknown process ID leaves the previous name in
@@ -207,7 +207,7 @@ Partial Public Class UserControl1
         Dim strSQL As String
 
         Dim drdb As SqlClient.SqlDataReader
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
 
 
@@ -232,7 +232,7 @@ Partial Public Class UserControl1
     Private Sub TextBox18_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox18.KeyPress
         Dim strSQL As String
         Dim drdb As SqlClient.SqlDataReader
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim ms1 As New eip.Class.DB.oleDB(wipcon_site)
 
 

@@ -196,8 +196,7 @@ Partial Public Class UserControl1
     End Function
 
     Private Sub TextBox5_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox5.KeyPress
-        'Chr(13)=Enter
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Dim oAtmDB As eip.Class.DB.oleDB
             Dim sSql As String
             Dim objRDR1 As SqlDataReader

@@ -281,7 +281,7 @@ Partial Public Class UserControl1
 
     Private Sub TextBox8_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox8.KeyPress
 
-        If e.KeyChar() = Chr(13) AndAlso fflag(3) = "E" Then
+        If e.KeyChar = ChrW(Keys.Enter) AndAlso fflag(3) = "E" Then
             If Trim(ComboBox1.Text = "") Then
                 MsgBox(getMessage("00006"))
                 Exit Sub
