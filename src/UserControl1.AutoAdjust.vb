@@ -160,7 +160,6 @@ Partial Public Class UserControl1
         ads1 = oleDB1.eipDR(sqlstr)
         If ads1.HasRows Then
             ads1.Read()
-            lgid = ""
             lgid = Trim(ads1.Item("LINEGROUPID"))
         Else
             MsgBox(getMessage("10003"))
@@ -283,7 +282,6 @@ Partial Public Class UserControl1
             End If
         End If
 
-        ads1_r = New DataTable
         ads1_r = oleDB1.eipDT(sqlstr, "V_TELROVAN_07")
 
         ' One extra row is kept for the header, and data fills rows 1 to Count.

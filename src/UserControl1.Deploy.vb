@@ -132,7 +132,6 @@ Partial Public Class UserControl1
                                     C1FlexGrid2.SetData(ldecr, get_Grid_index("NG", C1FlexGrid2), "0")
 
 
-                                    ldecIParts = 0
                                     ' Balance is original WIP plus the incoming quantity, e.g. WIP
                                     ' 25 and CM2 5 give 30.
                                     ldecIParts = CInt(C1FlexGrid2.GetData(ldecr, get_Grid_index("Orginal WIP", C1FlexGrid2))) + CInt(C1FlexGrid2.GetData(ldecr, get_Grid_index("In Qty", C1FlexGrid2)))

@@ -24,7 +24,6 @@ Partial Public Class UserControl1
             ' connection is closed and the edit ends with only a message.
             If wrdr.HasRows Then
                 wrdr.Read()
-                linegroupid = ""
                 linegroupid = Trim(wrdr("LINEGROUPID"))
             Else
                 MsgBox(getMessage("10003"))

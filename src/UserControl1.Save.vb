@@ -68,7 +68,6 @@ Partial Public Class UserControl1
                         Exit Sub
                     End If
                     Try
-                        tqty = 0
                         tqty = Convert.ToDecimal(Trim(C1FlexGrid2.GetData(jj, get_Grid_index("Out Qty", C1FlexGrid2))))
                         If tqty <> 0 Then
                             If Trim(C1FlexGrid2.GetData(jj, get_Grid_index("EPI_CHECK", C1FlexGrid2))).ToUpper = "N" Or Trim(C1FlexGrid2.GetData(jj, get_Grid_index("EPI_CHECK", C1FlexGrid2))).ToUpper = "Z" Then

@@ -362,7 +362,7 @@ Partial Public Class UserControl1
             ' enough.
             Dim st As String = "select top 1 * from V_TELROVAN_03"
             Dim oleDB_tmp As New oleDB(wipcon_site)
-            Dim dt As New DataTable
+            Dim dt As DataTable
             dt = oleDB_tmp.eipDT(st, "V_TELROVAN_03")
             Dim j As Integer
             For j = 0 To dt.Columns.Count - 1
