@@ -131,9 +131,7 @@ Partial Public Class UserControl1
             ingDB.eipTranCommand()
             Try
                 eipstring = "insert EPI_MOVEINOUT_M (DOCTYPE,DOCNO,UDATE,UTIME,USERID,OUT_WAREHOUSE_ID,NG_WAREHOUSE_ID,OPID,SHIFTID,REQUISITE_DOC,OUT_INVENTORY_DOC,NG_INVENTORY_DOC,MEMO) values(@DOCTYPE,@DOCNO,@UDATE,@UTIME,@USERID,@OUT_WAREHOUSE_ID,@NG_WAREHOUSE_ID,@OPID,@SHIFTID,@REQUISITE_DOC,@OUT_INVENTORY_DOC,@NG_INVENTORY_DOC,@MEMO)"
-                ingDB.eipExec(eipstring, New SqlParameter("@DOCTYPE", Trim(get_filit(ComboBox1.Text, 0))), New SqlParameter("@DOCNO", Trim(TextBox8.Text)), New SqlParameter("@UDATE", Trim(TextBox71.Text)), New SqlParameter("@UTIME", Trim(TextBox4.Text)), New SqlParameter("@USERID", Trim(TextBox9.Text)), _
-                    New SqlParameter("@OUT_WAREHOUSE_ID", Trim(TextBox1.Text)), New SqlParameter("@NG_WAREHOUSE_ID", Trim(TextBox10.Text)), New SqlParameter("@OPID", Trim(TextBox5.Text)), New SqlParameter("@SHIFTID", Trim(get_filit(ComboBox2.Text, 0))), New SqlParameter("@REQUISITE_DOC", Trim(TextBox43.Text)), _
-                    New SqlParameter("@OUT_INVENTORY_DOC", Trim(TextBox3.Text)), New SqlParameter("@NG_INVENTORY_DOC", Trim(TextBox11.Text)), New SqlParameter("@MEMO", Trim(TextBox7.Text)))
+                ingDB.eipExec(eipstring, header_parameters(Trim(TextBox7.Text)))
 
                 'edit 2006/3/22-------------------------------------------
                 ssql = Trim(get_filit(ComboBox1.Text, 2))
@@ -461,9 +459,7 @@ Partial Public Class UserControl1
                 ingDB.eipExec(eipstring)
                 eipstring = "update EPI_MOVEINOUT_M set UDATE = @UDATE,UTIME = @UTIME,USERID = @USERID,OUT_WAREHOUSE_ID = @OUT_WAREHOUSE_ID,NG_WAREHOUSE_ID = @NG_WAREHOUSE_ID,OPID = @OPID,SHIFTID = @SHIFTID,REQUISITE_DOC = @REQUISITE_DOC,OUT_INVENTORY_DOC = @OUT_INVENTORY_DOC,NG_INVENTORY_DOC = @NG_INVENTORY_DOC,MEMO = @MEMO where DOCTYPE = @DOCTYPE and DOCNO = @DOCNO"
                 TextBox48.Text = TextBox48.Text & "===" & eipstring
-                ingDB.eipExec(eipstring, New SqlParameter("@UDATE", Trim(TextBox71.Text)), New SqlParameter("@UTIME", Trim(TextBox4.Text)), New SqlParameter("@USERID", Trim(TextBox9.Text)), New SqlParameter("@OUT_WAREHOUSE_ID", Trim(TextBox1.Text)), New SqlParameter("@NG_WAREHOUSE_ID", Trim(TextBox10.Text)), _
-                    New SqlParameter("@OPID", Trim(TextBox5.Text)), New SqlParameter("@SHIFTID", Trim(get_filit(ComboBox2.Text, 0))), New SqlParameter("@REQUISITE_DOC", Trim(TextBox43.Text)), New SqlParameter("@OUT_INVENTORY_DOC", Trim(TextBox3.Text)), New SqlParameter("@NG_INVENTORY_DOC", Trim(TextBox11.Text)), _
-                    New SqlParameter("@MEMO", Trim(TextBox7.Text) & "-取消投料:" & GetSystemDate()), New SqlParameter("@DOCTYPE", Trim(get_filit(ComboBox1.Text, 0))), New SqlParameter("@DOCNO", Trim(TextBox8.Text)))
+                ingDB.eipExec(eipstring, header_parameters(Trim(TextBox7.Text) & "-取消投料:" & GetSystemDate()))
                 For yy = 1 To C1FlexGrid1.Rows.Count - 1
                     If C1FlexGrid1.GetData(yy, get_Grid_index("C/K", C1FlexGrid1)) = True Then
                         eipstring = "insert EPI_MOVEINOUT_RUNNO_D (DOCTYPE,DOCNO,SNO1,RUNNO,PRODUCTID,PRODUCTNAME,MOVEIN_PROCESSNO,MOVEIN_PROCESSID,MOVEOUT_PROCESSNO,MOVEOUT_PROCESSID,MO_DOCTYPE,MO_DOCNO,ORIGINAL_WIP,INQTY,OUTQTY,NG,BALANCE) values('" & Trim(get_filit(ComboBox1.Text, 0)) & "','" & Trim(TextBox8.Text) & "','"
@@ -607,5 +603,17 @@ Partial Public Class UserControl1
             fflag(3) = "A"
         End If
     End Sub
+
+    ''' <summary>
+    ''' The header fields of EPI_MOVEINOUT_M as Save writes them (Add's insert, Edit's update),
+    ''' as @COLUMN parameters; the memo is given, as Edit adds a note to it.
+    ''' </summary>
+    Private Function header_parameters(ByVal memo As String) As SqlParameter()
+        Return New SqlParameter() {New SqlParameter("@DOCTYPE", Trim(get_filit(ComboBox1.Text, 0))), New SqlParameter("@DOCNO", Trim(TextBox8.Text)), _
+            New SqlParameter("@UDATE", Trim(TextBox71.Text)), New SqlParameter("@UTIME", Trim(TextBox4.Text)), New SqlParameter("@USERID", Trim(TextBox9.Text)), _
+            New SqlParameter("@OUT_WAREHOUSE_ID", Trim(TextBox1.Text)), New SqlParameter("@NG_WAREHOUSE_ID", Trim(TextBox10.Text)), New SqlParameter("@OPID", Trim(TextBox5.Text)), _
+            New SqlParameter("@SHIFTID", Trim(get_filit(ComboBox2.Text, 0))), New SqlParameter("@REQUISITE_DOC", Trim(TextBox43.Text)), _
+            New SqlParameter("@OUT_INVENTORY_DOC", Trim(TextBox3.Text)), New SqlParameter("@NG_INVENTORY_DOC", Trim(TextBox11.Text)), New SqlParameter("@MEMO", memo)}
+    End Function
 
 End Class
